@@ -1,0 +1,22 @@
+Public Class Form1Tests
+
+    <Fact>
+    Public Sub AddedDrawingsShowTheirOwnFormat()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "ScripterAdd")
+        Directory.CreateDirectory(sDir)
+        File.WriteAllBytes(Path.Combine(sDir, "a.dwg"), System.Text.Encoding.ASCII.GetBytes("AC1018" & New String(ChrW(0), 20)))
+        File.WriteAllText(Path.Combine(sDir, "b.dxf"), "  0" & vbCrLf & "SECTION" & vbCrLf & "  2" & vbCrLf & "HEADER" & vbCrLf & "  9" & vbCrLf & "$ACADVER" & vbCrLf & "  1" & vbCrLf & "AC1024" & vbCrLf & "  0" & vbCrLf & "ENDSEC" & vbCrLf)
+
+        Using f As New Form1()
+            f.AddFiles(New String() {Path.Combine(sDir, "a.dwg"), Path.Combine(sDir, "b.dxf")})
+            Assert.Equal(2, f.ListView1.Items.Count)
+            Assert.Equal("a.dwg", f.ListView1.Items(0).Text)
+            Assert.Equal(sDir, f.ListView1.Items(0).SubItems(1).Text)
+            Assert.Equal(STR_CAD2004, f.ListView1.Items(0).SubItems(17).Text)
+            Assert.Equal(DWG2004, f.ListView1.Items(0).Tag)
+            Assert.Equal(STR_CADDXF2010, f.ListView1.Items(1).SubItems(17).Text)
+            Assert.Equal(DXF2010, f.ListView1.Items(1).Tag)
+        End Using
+    End Sub
+
+End Class
