@@ -585,6 +585,7 @@ Jump_40:
                     End If
                 End With
 
+                Me.Visible = True
                 Exit Sub
 
             Case "7"
