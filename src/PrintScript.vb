@@ -1139,7 +1139,7 @@ Public Class PrintScript
                                 ReDim slashCut(2)
 
                                 jj = 0
-                                If FileSave = False Then
+                                If FileSave = True Then
                                     slashCut(0) = ";印刷尺度を使用して線の太さを尺度変更しますか? [はい(Y)/いいえ(N)]" & vbNewLine
                                     slashCut(1) = ";ペーパー空間を最初に印刷しますか? [はい(Y)/いいえ(N)]" & vbNewLine
                                     slashCut(2) = ";ペーパー空間のオブジェクトを隠線処理しますか? [はい(Y)/いいえ(N)]" & vbNewLine
@@ -1155,7 +1155,7 @@ Public Class PrintScript
                                 CADText = ""
 
                                 '各設定の質問を追加し、回答を付ける
-                                For Each Args In sSepw2
+                                For Each Args In New String() {sSepw2(1), sSepw2(2), sSepw2(0)}
                                     CADText &= slashCut(jj)
                                     ' The answer depends on the last character. A part ending in
                                     ' "る" gives Y for the first and third answers but N for the
