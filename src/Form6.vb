@@ -16,7 +16,7 @@ Public Class Form6
     ' (既定値は PrintScript.PlotStampAction と同じ)
     '-----------------------------------------------------------------------
     Private Sub Form6_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Fields 0 to 6: drawing name, layout, date/time, login, device, paper, scale.
+        ' 図面名、レイアウト名、日付と時刻、ログイン名、デバイス名、用紙サイズ、印刷尺度
         CheckBox1.Checked = ReadBool("PrintStampField0", True)
         CheckBox2.Checked = ReadBool("PrintStampField1", False)
         CheckBox3.Checked = ReadBool("PrintStampField2", True)
@@ -25,8 +25,7 @@ Public Class Form6
         CheckBox6.Checked = ReadBool("PrintStampField5", False)
         CheckBox7.Checked = ReadBool("PrintStampField6", False)
 
-        ' PlotStampAction's default for position, course and unit is "" (an empty answer); with no
-        ' or an unknown setting the list shows its first entry, which is what OK then saves.
+        ' 位置・方向・単位は、設定が無ければ一覧の先頭
         SelectItem(ComboBox1, GetSetting(Application.ProductName, SECTION, "PrintStampPosition", ""))
         SelectItem(ComboBox2, GetSetting(Application.ProductName, SECTION, "PrintStampCourse", ""))
         CheckBox8.Checked = ReadBool("PrintStampField7", False)
@@ -34,23 +33,15 @@ Public Class Form6
         TextBox1.Text = GetSetting(Application.ProductName, SECTION, "PrintStampOffsetX", "2")
         TextBox2.Text = GetSetting(Application.ProductName, SECTION, "PrintStampOffsetY", "2")
 
-        ' Only the exact text "True" means the printable area, as in PlotStampAction.
         If GetSetting(Application.ProductName, SECTION, "PrintStampTerritory1", "") = "True" Then
             RadioButton1.Checked = True
         Else
             RadioButton2.Checked = True
         End If
 
-        ' The installed font families are offered, but any name can be typed.
-        Try
-            ComboBox4.BeginUpdate()
-            For Each ff As FontFamily In FontFamily.Families
-                ComboBox4.Items.Add(ff.Name)
-            Next
-        Catch ex As Exception
-        Finally
-            ComboBox4.EndUpdate()
-        End Try
+        For Each ff As FontFamily In FontFamily.Families
+            ComboBox4.Items.Add(ff.Name)
+        Next
         ComboBox4.Text = GetSetting(Application.ProductName, SECTION, "PrintStampFontName", "")
         TextBox3.Text = GetSetting(Application.ProductName, SECTION, "PrintStampFontHeight", "")
         CheckBox9.Checked = ReadBool("PrintStampField8", False)
@@ -60,16 +51,9 @@ Public Class Form6
     End Sub
 
     '-----------------------------------------------------------------------
-    ' OK ボタン：入力を確認して保存し、閉じる
+    ' OK ボタン：保存して閉じる
     '-----------------------------------------------------------------------
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' The offsets are written as "X,Y", so each must be a plain number; the font height may be
-        ' left empty (an empty answer keeps AutoCAD's current height).
-        If Not CheckNumber(TextBox1, False, "オフセット") OrElse Not CheckNumber(TextBox2, False, "オフセット") _
-            OrElse Not CheckNumber(TextBox3, True, "高さ") Then
-            Exit Sub
-        End If
-
         SaveSetting(Application.ProductName, SECTION, "PrintStampField0", CheckBox1.Checked.ToString)
         SaveSetting(Application.ProductName, SECTION, "PrintStampField1", CheckBox2.Checked.ToString)
         SaveSetting(Application.ProductName, SECTION, "PrintStampField2", CheckBox3.Checked.ToString)
@@ -94,14 +78,10 @@ Public Class Form6
     End Sub
 
     '-----------------------------------------------------------------------
-    ' 真偽値の設定を読む（"True"/"False" 以外や数値以外の文字は既定値にする）
+    ' 真偽値の設定を読む
     '-----------------------------------------------------------------------
     Private Function ReadBool(ByVal key As String, ByVal def As Boolean) As Boolean
-        Try
-            Return CBool(GetSetting(Application.ProductName, SECTION, key, def.ToString))
-        Catch ex As Exception
-            Return def
-        End Try
+        Return CBool(GetSetting(Application.ProductName, SECTION, key, def.ToString))
     End Function
 
     '-----------------------------------------------------------------------
@@ -114,22 +94,5 @@ Public Class Form6
         End If
         cmb.SelectedIndex = i
     End Sub
-
-    '-----------------------------------------------------------------------
-    ' 数値の確認（"," は X,Y の区切りになるので認めない）。違えば知らせてダイアログを閉じない
-    '-----------------------------------------------------------------------
-    Private Function CheckNumber(ByVal box As TextBox, ByVal allowEmpty As Boolean, ByVal what As String) As Boolean
-        Dim d As Double
-        Dim s As String = box.Text.Trim
-        If (allowEmpty AndAlso s = "") OrElse Double.TryParse(s, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then
-            Return True
-        End If
-        MessageBox.Show(Me, what & "には数値を入力してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ' Button1 has DialogResult OK; None keeps the dialog open.
-        Me.DialogResult = DialogResult.None
-        box.Focus()
-        box.SelectAll()
-        Return False
-    End Function
 
 End Class
