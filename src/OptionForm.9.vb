@@ -200,17 +200,21 @@ Partial Public Class OptionForm
         ComboBox3.SelectedIndex = 0
         ' The paper list follows the name set here, so it has to be assigned before PaperSizes is
         ' read.
-        PrintDocument1.PrinterSettings.PrinterName = ComboBox1.Text
+        Try
+            PrintDocument1.PrinterSettings.PrinterName = ComboBox1.Text
 
-        Dim appSize As System.Drawing.Printing.PaperSize
-        For Each appSize In PrintDocument1.PrinterSettings.PaperSizes
-            ComboBox3.Items.Add(appSize.PaperName)
-        Next
+            Dim appSize As System.Drawing.Printing.PaperSize
+            For Each appSize In PrintDocument1.PrinterSettings.PaperSizes
+                ComboBox3.Items.Add(appSize.PaperName)
+            Next
+        Catch ex As Exception
+            ' Mono では、プリンターに無い名前（.pc3）が例外になる。Windows と同じく用紙なしとする
+        End Try
 
         ' When the device reports no paper sizes, the list stored under "Plotters" for this
         ' version, profile and device is used. Key example: "15:Default:plotter.pc3"; a stored
         ' value "A4;A3" adds two entries. "?" means nothing was stored.
-        If PrintDocument1.PrinterSettings.PaperSizes.Count <= 0 Then
+        If ComboBox3.Items.Count <= 1 Then
             sPrinterPaperData = GetSetting(Application.ProductName, "AutoCAD LT Version", "Select ACLT", "-1")
 
             findstr = GetSetting(Application.ProductName, "Plotters", sPrinterPaperData & ":" & cmbProfile.Text & ":" & ComboBox1.Text, "?")
