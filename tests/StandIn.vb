@@ -49,3 +49,21 @@ Module StandIn
         Return f
     End Function
 End Module
+
+Module Dialogs
+    ' Acts on the dialog of type T once a modal call has shown it (as a user would, then clicks on).
+    Public Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
+        Dim tm As New Timer()
+        tm.Interval = 300
+        AddHandler tm.Tick, Sub()
+                                For Each fm As Form In Application.OpenForms
+                                    If TypeOf fm Is T AndAlso fm.Visible Then
+                                        tm.Stop()
+                                        act(CType(fm, T))
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+End Module
