@@ -938,7 +938,7 @@ Public Class TextReplace
                                             Case "3"    '3:プレゼンテーション
                                                 sLayoutList = sLayoutList & "プレゼンテーション"
                                             Case "4"    '4:最大
-                                                sLayoutList = sLayoutList & "最大"
+                                                sLayoutList = sLayoutList & "最高品質"
                                             Case "5"    '5:ワイヤフレーム
                                                 sLayoutList = sLayoutList & ""
                                         End Select
@@ -1263,6 +1263,8 @@ Public Class TextReplace
                             End If
 
                             File.Copy(sPathName & sAcadVers, SW & "\" & sTempFileName, True)
+                            '置換するDXFファイルは置換の設定と同じ行の順に並べる
+                            ReDim Preserve sChengeList(iD) : sChengeList(iD) = Path.ChangeExtension(SW & "\" & sTempFileName, ".dxf")
                             Dim FI As New FileInfo(SW & "\" & sTempFileName)
                             '読み取り専用を外しておく
                             If (FI.Attributes And FileAttributes.ReadOnly) = _
@@ -1447,9 +1449,6 @@ Public Class TextReplace
                     End If
                 End While
             End If
-            ' Without sorting, the larger array comes first and the smaller one is appended. With
-            ' equal sizes, the DXF files come first.
-            sChengeList = ArrayPlus(sDWGFiles, sDxfFilesData, False)
             'テキストの置換
             If TextChenge(fForm, sChengeList, bReplaceEnb1, bReplaceEnb2, _
                 sSearchString1, sChangeString1, sSearchString2, sChangeString2, _
