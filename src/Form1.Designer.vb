@@ -371,37 +371,37 @@ Partial Class Form1
         '
         'ColumnHeader33
         '
-        Me.ColumnHeader33.Text = "加算設定1"
+        Me.ColumnHeader33.Text = "文字の種類"
         Me.ColumnHeader33.Width = 80
         '
         'ColumnHeader34
         '
-        Me.ColumnHeader34.Text = "加算設定2"
+        Me.ColumnHeader34.Text = "既存文字の削除"
         Me.ColumnHeader34.Width = 80
         '
         'ColumnHeader35
         '
-        Me.ColumnHeader35.Text = "加算設定3"
+        Me.ColumnHeader35.Text = "加算する位置"
         Me.ColumnHeader35.Width = 80
         '
         'ColumnHeader36
         '
-        Me.ColumnHeader36.Text = "加算設定4"
+        Me.ColumnHeader36.Text = "番号"
         Me.ColumnHeader36.Width = 80
         '
         'ColumnHeader37
         '
-        Me.ColumnHeader37.Text = "加算設定5"
+        Me.ColumnHeader37.Text = "文字スタイル"
         Me.ColumnHeader37.Width = 80
         '
         'ColumnHeader38
         '
-        Me.ColumnHeader38.Text = "加算設定6"
+        Me.ColumnHeader38.Text = "位置合わせ"
         Me.ColumnHeader38.Width = 80
         '
         'ColumnHeader39
         '
-        Me.ColumnHeader39.Text = "加算設定7"
+        Me.ColumnHeader39.Text = "文字サイズ"
         Me.ColumnHeader39.Width = 80
         '
         'OpenFileDialog1

@@ -2231,13 +2231,13 @@ Public Class PrintScript
                             If sepw(2) = "" Then
                                 Reses4 = Reses4 & PosSep(0) & "," & PosSep(1) & vbNewLine &
                                          Reses2 & Reses3 &
-                                         sepw(0) & sepw(1) & PosSep(2) & "," & PosSep(3) &
+                                         sepw(0) & sepw(1) & sepw(3) & PosSep(2) & "," & PosSep(3) &
                                          vbNewLine &
                                          ini & vbNewLine & vbNewLine
                             Else
                                 Reses4 = Reses4 & PosSep(0) & "," & PosSep(1) & vbNewLine &
                                          Reses2 & Reses3 &
-                                         sepw(0) & sepw(1) & sepw(2) &
+                                         sepw(0) & sepw(1) & sepw(3) & sepw(2) &
                                          ini & vbNewLine & vbNewLine
                             End If
 
