@@ -312,10 +312,10 @@ Partial Public Class OptionForm
         If (AC_Version >= 0) And AutoCADRegistry(AC_Version, sRegistry, C1, sCADName, iPathLength) Then
 
             For Each fi In fiPlotter
-                If ComboBox1.Text = fi.ToString Then sPlotter = fi.ToString
+                If ComboBox1.Text = fi.Name Then sPlotter = fi.Name
                 ' For each plotter, PLOT is answered up to the paper size prompt, where "?" lists
                 ' the sizes; the two escapes cancel the command before the next plotter starts.
-                sMessage &= "PLOT" & vbCrLf & "Y" & vbCrLf & "Model" & vbCrLf & fi.ToString & vbCrLf & "?" & vbCrLf & ChrW(27) & ChrW(27)
+                sMessage &= "PLOT" & vbCrLf & "Y" & vbCrLf & "Model" & vbCrLf & fi.Name & vbCrLf & "?" & vbCrLf & ChrW(27) & ChrW(27)
             Next
             ' COPYHIST puts the command history on the clipboard, which the parsing below reads
             ' once AutoCAD has exited.
@@ -399,7 +399,7 @@ Chk_NOP:
                         chk = True
                     ElseIf chk = True Then
                         strGetText(cnt) = VB.Left(strGetText(cnt), strGetText(cnt).Length - 1)
-                        SaveSetting(Application.ProductName, "Plotters", AC_Version & ":" & cmbProfile.Text & ":" & fiPlotter(y - 1).ToString, strGetText(cnt))
+                        SaveSetting(Application.ProductName, "Plotters", AC_Version & ":" & cmbProfile.Text & ":" & fiPlotter(y - 1).Name, strGetText(cnt))
                         Exit For
                     End If
                 Next
