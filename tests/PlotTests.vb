@@ -3,6 +3,7 @@ Public Class PlotTests
     <Fact>
     Public Sub StartFindsTheInstalledCAD()
         Install()
+        SaveSetting("Scripter", STR_REG_ACLT, "Select ACLT", "")
         DeleteSetting("Scripter", STR_REG_ACLT)
         Using f As New Form1()
             f.Show()
