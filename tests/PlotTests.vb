@@ -40,10 +40,13 @@ Public Class PlotTests
     End Sub
 
     <Fact>
-    Public Sub DrawingDeletedAfterListingIsError2()
+    Public Sub DrawingTooNewForTheCADIsError1AndDeletedAfterListingIsError2()
         Dim sDir As String = MakeDrawings("ScripterMissing")
         Using f As Form1 = MainWindow()
-            f.AddFiles(New String() {Path.Combine(sDir, "a.dxf")})
+            f.AddFiles(New String() {Path.Combine(sDir, "a.dxf"), Path.Combine(sDir, "b.dwg")})
+            SaveSetting("Scripter", STR_REG_ACLT, "Select ACLT", CStr(LT2004))
+            Assert.Equal("Error 1", f.MakeScript(1, False))
+            SaveSetting("Scripter", STR_REG_ACLT, "Select ACLT", CStr(LT2021))
             File.Delete(Path.Combine(sDir, "a.dxf"))
             Assert.Equal("Error 2", f.MakeScript(1, False))
         End Using
