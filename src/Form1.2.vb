@@ -10,7 +10,7 @@ Partial Public Class Form1
     Private Function DefaultSubItems() As String()
         Dim sItem(38) As String
         Dim i As Integer
-        Dim iVer As Integer = CInt(GetSetting(Application.ProductName, STR_REG_ACLT, "Select ACLT", "-1"))
+        Dim iVer As Integer = SelectedCAD()
 
         For i = 2 To 38
             sItem(i) = STR_ENB_TEXT

@@ -52,9 +52,7 @@ Partial Public Class Form1
         If sTemp = "" Then sTemp = Path.GetTempPath.TrimEnd("\"c, "/"c)
         sTemp &= "\" & STR_TEMP_FOLDER
         For i = 0 To sRows.Length - 1
-            With ListView1.SelectedItems(i)
-                sRows(i) = .Tag & STR_CMD_SEPARATOR & .SubItems(1).Text & "\" & Path.GetFileNameWithoutExtension(.Text) & STR_CMD_SEPARATOR & .Index
-            End With
+            sRows(i) = RowPath(ListView1.SelectedItems(i)) & STR_CMD_SEPARATOR & ListView1.SelectedItems(i).Index
         Next
         Using f2 As Form2 = ProgressForm()
             For iWhat = 0 To 2
