@@ -989,7 +989,7 @@ Public Class TextReplace
                         If Directory.Exists(proAssiNm) = True Then
                             Dim proAssiFolder() As String = Directory.GetFiles(proAssiNm)
                             For i = 0 To UBound(proAssiFolder)
-                                If proAssiFolder(i).Replace(proAssiNm & "\", "") = sLO(46).Trim Then
+                                If Path.GetFileName(proAssiFolder(i)) = sLO(46).Trim Then
                                     bFlg = True
                                     Exit For
                                 End If

@@ -61,10 +61,11 @@ Public Class TextReplaceTests
             f.ListView1.Items(1).Selected = True
             Assert.Equal(0, f.ReadDrawings())
             Dim row As ListViewItem = f.ListView1.Items(1)
-            Assert.Equal("Layout1/Stand-in PDF.pc3/ISO A3 (420.00 x 297.00 mm)/ミリ/横/いいえ/レイアウト/1=1/5.00,10.00/使用/隠線処理しない|尺度変更しない|最後に印刷する", _
-                         String.Join("/", Array.ConvertAll(New Integer() {2, 3, 4, 5, 6, 7, 8, 9, 10, 12, 13}, Function(c) row.SubItems(c).Text)))
+            Assert.Equal("Layout1/Stand-in PDF.pc3/ISO A3 (420.00 x 297.00 mm)/ミリ/横/いいえ/レイアウト/1=1/5.00,10.00/monochrome.ctb/使用/隠線処理しない|尺度変更しない|最後に印刷する", _
+                         String.Join("/", Array.ConvertAll(New Integer() {2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12, 13}, Function(c) row.SubItems(c).Text)))
             Assert.Equal("Model", f.ListView1.Items(0).SubItems(2).Text)
             Assert.Equal("Stand-in Plotter.pc3", f.ListView1.Items(0).SubItems(3).Text)
+            Assert.Equal("acad.ctb", f.ListView1.Items(0).SubItems(11).Text)
         End Using
         Assert.Equal("Model^/';Layout1", GetSetting("Scripter", STR_REG_SCR, "LayoutList", ""))
         Assert.Equal("View1", GetSetting("Scripter", STR_REG_SCR, "WindowNameList", ""))
