@@ -8,6 +8,8 @@ Public Class MyProcess
     Public Shared Function ShowPrevProcess() As Boolean
         Dim hThisProcess As Process = Process.GetCurrentProcess()
         Dim hProcesses() As Process = Process.GetProcessesByName(hThisProcess.ProcessName)
+        ' Mono では、ほかの Scripter は実行環境の名前 (mono-sgen) で並ぶので、その名前で探す
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then hProcesses = Process.GetProcessesByName(System.IO.Path.GetFileNameWithoutExtension(hThisProcess.MainModule.FileName))
 
         For Each hProcess As Process In hProcesses
             If hProcess.Id <> hThisProcess.Id AndAlso IsSameProgram(hProcess) Then

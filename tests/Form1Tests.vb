@@ -19,4 +19,24 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ' The README's start command run twice: the second ends by itself, the first goes on.
+    ' A shell whose command line only names Scripter.exe is not a running Scripter.
+    <Fact>
+    Public Sub SecondStartEndsWhileTheFirstRuns()
+        Dim sExe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../src/bin/Debug/net48/Scripter.exe"))
+        Dim shell As Process = Process.Start("sh", "-c ""sleep 20; : " & sExe & """")
+        Dim first As Process = Process.Start("mono", """" & sExe & """")
+        Try
+            Threading.Thread.Sleep(5000)
+            Assert.False(first.HasExited)
+            Dim second As Process = Process.Start("mono", """" & sExe & """")
+            Assert.True(second.WaitForExit(20000))
+            Assert.Equal(0, second.ExitCode)
+            Assert.False(first.HasExited)
+        Finally
+            first.Kill()
+            shell.Kill()
+        End Try
+    End Sub
+
 End Class
