@@ -301,7 +301,7 @@ Public Class TextReplace
                     ' program runs.
                     Application.DoEvents()
                     If Pro = True Then
-                        If Not IsNothing(newProcess) Then
+                        If Not IsNothing(newProcess) AndAlso Not newProcess.HasExited Then
                             newProcess.Kill()
                         End If
                         Pro = False
@@ -384,14 +384,14 @@ Public Class TextReplace
         Catch ex As Exception
             ' Catch and Finally both kill a CAD process that is still running and clear Pro, so a
             ' cancel request made during an error does not carry into the next run.
-            If bAclt = True Then
+            If bAclt = True AndAlso Not newProcess.HasExited Then
                 newProcess.Kill()   '予期せぬエラーでaclt.exeが残らないように
             End If
             Pro = False
             MessageBox.Show(ex.Message & vbNewLine & vbNewLine & "エラーの発生場所は" & vbNewLine & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return -1
         Finally
-            If bAclt = True Then
+            If bAclt = True AndAlso Not newProcess.HasExited Then
                 newProcess.Kill()   '予期せぬエラーでaclt.exeが残らないように
             End If
             Pro = False
@@ -682,8 +682,6 @@ Public Class TextReplace
                     End If
                     '"AcDbPlotSettings" [1]でModelがある
                     iA = Acdbplot(sDxfData, "AcDbPlotSettings", "1", 0)
-                    '"AcDbLayout" [2]で次のレイアウト
-                    lB = sDxfData.IndexOf("AcDbLayout", iA)
 
                     'ない場合はここで終わり
                     If iA < 0 Then
@@ -691,6 +689,8 @@ Public Class TextReplace
                         ' message, and later rows stay empty.
                         Return False
                     End If
+                    '"AcDbLayout" [2]で次のレイアウト
+                    lB = sDxfData.IndexOf("AcDbLayout", iA)
                     If lB < 0 Then  'IndexOf()で見つからない場合は-1
                         lB = 1024   '見つからない場合の初期値
                     Else
@@ -1434,7 +1434,7 @@ Public Class TextReplace
 
                     Application.DoEvents()
                     If Pro = True Then
-                        If Not IsNothing(newProcess) Then
+                        If Not IsNothing(newProcess) AndAlso Not newProcess.HasExited Then
                             newProcess.Kill()
                         End If
                         Pro = False
@@ -1523,11 +1523,11 @@ Public Class TextReplace
                 FileClose(iOFnum2)
 
                 'DXFをDWGに変換するプロセス　開始
-                sAcltWork = Left(sDWGFiles(0), sDWGFiles(0).LastIndexOf("\")) & "\*.dwg"
-                ' All DWG files in the folder of the first entry are deleted before the second
-                ' run, so the wait loop only sees DWGs the script saves anew. Only that one folder
-                ' is cleared.
-                Kill(sAcltWork)
+                ' The DWG copies beside the DXF files are deleted before the second run, so the
+                ' wait loop only sees DWGs the script saves anew. Other files in the folders stay.
+                For Each SW In sDWGFiles
+                    File.Delete(Path.ChangeExtension(SW, ".dwg"))
+                Next
                 ' sCopyOriginFolder still holds " /b" and the path of Print.scr, which now
                 ' contains the DXF-to-DWG script.
                 GoACLT(ACLT_Pass, sCopyOriginFolder)
@@ -1539,7 +1539,7 @@ Public Class TextReplace
                 While bAclt = True
                     Application.DoEvents()
                     If Pro = True Then
-                        If IsNothing(newProcess) = False Then
+                        If IsNothing(newProcess) = False AndAlso Not newProcess.HasExited Then
                             newProcess.Kill()
                         End If
                         Pro = False
@@ -1583,7 +1583,7 @@ Public Class TextReplace
                 Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return -1
         Finally
-            If bAclt = True Then
+            If bAclt = True AndAlso Not newProcess.HasExited Then
                 newProcess.Kill()   '予期せぬエラーでaclt.exeが残らないように
             End If
             Pro = False
@@ -1758,10 +1758,10 @@ Public Class TextReplace
     ''' Applies up to two regex replacements to each file in DXFName, writing over the same file,
     ''' with settings taken by position i. Each SearchString is a regular expression, not plain
     ''' text, and each replacement follows Regex.Replace substitution rules such as $1. BigSmall
-    ''' True means case sensitive. Word adds "\s" in front, so the whitespace before the match is
-    ''' consumed and replaced too. Pass 2 reads the file again after pass 1 has written it, so it
-    ''' sees pass 1's result. Only OutOfMemoryException is handled here; a bad pattern raises to the
-    ''' Catch in TextReplaceScript.
+    ''' True means case sensitive. Word matches only where no letter, digit or _ stands next to the
+    ''' match, and leaves the text around it as it is. Pass 2 reads the file again after pass 1 has
+    ''' written it, so it sees pass 1's result. Only OutOfMemoryException is handled here; a bad
+    ''' pattern raises to the Catch in TextReplaceScript.
     ''' </summary>
     Private Function TextChenge(ByVal fForm As Form2, ByVal DXFName() As String, _
                                 ByVal Enb1() As Boolean, ByVal Enb2() As Boolean, _
@@ -1813,13 +1813,13 @@ Public Class TextReplace
                     Select Case True
                         Case BigSmall(i) And Word(i)
                             regex = New System.Text.RegularExpressions.Regex( _
-                                "\s" & SearchString1(i), System.Text.RegularExpressions.RegexOptions.Compiled)
+                                "(?<!\w)(?:" & SearchString1(i) & ")(?!\w)", System.Text.RegularExpressions.RegexOptions.Compiled)
                         Case BigSmall(i) And Not Word(i)
                             regex = New System.Text.RegularExpressions.Regex( _
                                 SearchString1(i), System.Text.RegularExpressions.RegexOptions.Compiled)
                         Case Not BigSmall(i) And Word(i)
                             regex = New System.Text.RegularExpressions.Regex( _
-                                "\s" & SearchString1(i), System.Text.RegularExpressions.RegexOptions.IgnoreCase Or _
+                                "(?<!\w)(?:" & SearchString1(i) & ")(?!\w)", System.Text.RegularExpressions.RegexOptions.IgnoreCase Or _
                                 System.Text.RegularExpressions.RegexOptions.Compiled)
                         Case Else
                             regex = New System.Text.RegularExpressions.Regex( _
@@ -1869,13 +1869,13 @@ Public Class TextReplace
                     Select Case True
                         Case BigSmall(i) And Word(i)
                             regex = New System.Text.RegularExpressions.Regex( _
-                                "\s" & SearchString2(i), System.Text.RegularExpressions.RegexOptions.Compiled)
+                                "(?<!\w)(?:" & SearchString2(i) & ")(?!\w)", System.Text.RegularExpressions.RegexOptions.Compiled)
                         Case BigSmall(i) And Not Word(i)
                             regex = New System.Text.RegularExpressions.Regex( _
                                 SearchString2(i), System.Text.RegularExpressions.RegexOptions.Compiled)
                         Case Not BigSmall(i) And Word(i)
                             regex = New System.Text.RegularExpressions.Regex( _
-                                "\s" & SearchString2(i), System.Text.RegularExpressions.RegexOptions.IgnoreCase Or _
+                                "(?<!\w)(?:" & SearchString2(i) & ")(?!\w)", System.Text.RegularExpressions.RegexOptions.IgnoreCase Or _
                                 System.Text.RegularExpressions.RegexOptions.Compiled)
                         Case Else
                             regex = New System.Text.RegularExpressions.Regex( _

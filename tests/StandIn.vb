@@ -66,4 +66,23 @@ Module Dialogs
                             End Sub
         tm.Start()
     End Sub
+
+    ' Runs act and gives how many message boxes the program showed meanwhile; each is closed as a user clicks OK.
+    Public Function MessageBoxesDuring(ByVal act As Action) As Integer
+        Dim n As Integer = 0
+        Using tm As New Timer()
+            tm.Interval = 300
+            AddHandler tm.Tick, Sub()
+                                    For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                        If fm.GetType().Name = "MessageBoxForm" AndAlso fm.Visible Then
+                                            n += 1
+                                            fm.Close()
+                                        End If
+                                    Next
+                                End Sub
+            tm.Start()
+            act()
+        End Using
+        Return n
+    End Function
 End Module

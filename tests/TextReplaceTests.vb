@@ -3,21 +3,50 @@ Public Class TextReplaceTests
 
     ' Columns 19-26 as the settings dialog writes them: the first replacement only, case sensitive, part of a word.
     Private Sub SetReplace(ByVal f As Form1, ByVal iRow As Integer, ByVal sFind As String, ByVal sNew As String)
-        Dim sCols() As String = {"有効", sFind, sNew, "無効", "", "", "区別する", "一部のみ"}
+        SetReplace(f, iRow, New String() {"有効", sFind, sNew, "無効", "", "", "区別する", "一部のみ"})
+    End Sub
+
+    Private Sub SetReplace(ByVal f As Form1, ByVal iRow As Integer, ByVal sCols() As String)
         For i As Integer = 0 To 7
             f.ListView1.Items(iRow).SubItems(19 + i).Text = sCols(i)
         Next
+    End Sub
+
+    ' Sets Pro, as the progress window's stop button does, as soon as the CAD program it started has ended.
+    Private Sub StopWhenCADEnds()
+        Dim t As New Threading.Thread(Sub()
+                                          Dim bSeen As Boolean = False, bRuns As Boolean
+                                          Do
+                                              bRuns = False
+                                              For Each sDir As String In Directory.GetDirectories("/proc")
+                                                  Try
+                                                      If File.ReadAllText(sDir & "/cmdline").Contains("AutoCAD/bin") Then bRuns = True
+                                                  Catch ex As Exception
+                                                  End Try
+                                              Next
+                                              bSeen = bSeen Or bRuns
+                                              Threading.Thread.Sleep(2)
+                                          Loop Until bSeen And Not bRuns
+                                          Pro = True
+                                      End Sub)
+        t.IsBackground = True
+        t.Start()
     End Sub
 
     <Fact>
     Public Sub ReplaceWritesTheChangedDrawingIntoTheWorkFolder()
         Dim sDir As String = MakeDrawings("ScripterReplace")
         Dim sWork As String = Path.Combine(sDir, "work")
+        Directory.CreateDirectory(sWork)
+        File.WriteAllText(Path.Combine(sWork, "other.dwg"), "AC1032")
         Using f As Form1 = MainWindow()
             f.AddFiles(New String() {Path.Combine(sDir, "b.dwg")})
             SetReplace(f, 0, "PART-001", "PART-777")
+            StopWhenCADEnds()
+            Assert.Equal(0, MessageBoxesDuring(Sub() Assert.Equal(-1, f.ReplaceTexts(sWork))))
             Assert.Equal(0, f.ReplaceTexts(sWork))
         End Using
+        Assert.True(File.Exists(Path.Combine(sWork, "other.dwg")))
         Dim sCopy As String = File.ReadAllText(Path.Combine(sWork, "b.dwg"))
         Assert.StartsWith("AC1032", sCopy)
         Assert.Contains("PART-777", sCopy)
@@ -44,6 +73,18 @@ Public Class TextReplaceTests
         Assert.Contains("PART-001", sA)
     End Sub
 
+    ' Whole words only: "REV" is a word of "REV A", "RE" is no word of "REVISION"; the text keeps its line.
+    <Fact>
+    Public Sub WholeWordReplacesOnlyWholeWords()
+        Dim sDir As String = MakeDrawings("ScripterWord")
+        Using f As Form1 = MainWindow()
+            f.AddFiles(New String() {Path.Combine(sDir, "a.dxf")})
+            SetReplace(f, 0, New String() {"有効", "REV", "REVISION", "有効", "RE", "XX", "区別する", "単語単位"})
+            Assert.Equal(0, f.ReplaceTexts(Path.Combine(sDir, "work")))
+        End Using
+        Assert.Contains(vbCrLf & "REVISION A" & vbCrLf, File.ReadAllText(Path.Combine(sDir, "work", "a.dxf")))
+    End Sub
+
     <Fact>
     Public Sub ReadFillsTheRowFromTheLayout1PlotSetupAndAddsTheNamesToTheLists()
         Dim sDir As String = MakeDrawings("ScripterRead")
@@ -66,6 +107,8 @@ Public Class TextReplaceTests
             Assert.Equal("Model", f.ListView1.Items(0).SubItems(2).Text)
             Assert.Equal("Stand-in Plotter.pc3", f.ListView1.Items(0).SubItems(3).Text)
             Assert.Equal("acad.ctb", f.ListView1.Items(0).SubItems(11).Text)
+            StopWhenCADEnds()
+            Assert.Equal(0, MessageBoxesDuring(Sub() Assert.Equal(-1, f.ReadDrawings())))
         End Using
         Assert.Equal("Model^/';Layout1", GetSetting("Scripter", STR_REG_SCR, "LayoutList", ""))
         Assert.Equal("View1", GetSetting("Scripter", STR_REG_SCR, "WindowNameList", ""))
