@@ -88,12 +88,15 @@ Partial Public Class OptionForm
 
 
     Private Sub cmbData_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbData.Validating
-        ' e.Cancel is left unset, so focus always leaves the box whatever the check returns.
+        ' A format the check rejects cancels, so focus stays in the box with its message, as in
+        ' ComboBox4_Validating.
         Dim chkflg As Boolean = cmbDataValdat()
+        e.Cancel = Not chkflg
     End Sub
 
     Private Sub cmbData_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbData.Validated
-        ' Clears any message cmbDataValdat left on the box once validation has finished.
+        ' Validated follows only an accepted format, so this clears the message of an earlier
+        ' rejected one.
         ErrorProvider1.SetError(CType(sender, Control), "")
     End Sub
 
@@ -164,6 +167,7 @@ Partial Public Class OptionForm
             End With
         Catch ex As Exception
         End Try
+        f.Dispose()
 
     End Sub
 

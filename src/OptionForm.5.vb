@@ -304,10 +304,19 @@ Jump_2:
                             A5 = A6 : A6 = .Item(iFirst + 1).SubItems(25).Text
                             A7 = A8 : A8 = .Item(iFirst + 1).SubItems(26).Text
                         End If
-                        If A1 <> A2 Then NA1 = STR_COMBOX_TEXT1 Else NA1 = A1
-                        If A3 <> A4 Then NA2 = STR_COMBOX_TEXT1 Else NA2 = A3
-                        If A5 <> A6 Then NA3 = STR_COMBOX_TEXT1 Else NA3 = A5
-                        If A7 <> A8 Then NA4 = STR_COMBOX_TEXT1 Else NA4 = A7
+                        ' A field already marked mixed is not evaluated again.
+                        If NA1 <> STR_COMBOX_TEXT1 Then
+                            If A1 <> A2 Then NA1 = STR_COMBOX_TEXT1 Else NA1 = A1
+                        End If
+                        If NA2 <> STR_COMBOX_TEXT1 Then
+                            If A3 <> A4 Then NA2 = STR_COMBOX_TEXT1 Else NA2 = A3
+                        End If
+                        If NA3 <> STR_COMBOX_TEXT1 Then
+                            If A5 <> A6 Then NA3 = STR_COMBOX_TEXT1 Else NA3 = A5
+                        End If
+                        If NA4 <> STR_COMBOX_TEXT1 Then
+                            If A7 <> A8 Then NA4 = STR_COMBOX_TEXT1 Else NA4 = A7
+                        End If
                     Next iFirst
                 End With
 Jump_30:
@@ -1240,7 +1249,10 @@ Jump_40:
                                 A2 = Split(.Item(iFirst).SubItems(10).Text, ",")
                                 A3 = Split(.Item(iFirst + 1).SubItems(10).Text, ",")
                             Else
-                                A2 = A3
+                                ' Later rows are compared with the running result, so a part
+                                ' marked mixed stays mixed, as in the scale below.
+                                A2(0) = e1
+                                A2(1) = e2
                                 A3 = Split(.Item(iFirst + 1).SubItems(10).Text, ",")
                             End If
                             If UBound(A2) = 0 Then

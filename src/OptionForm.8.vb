@@ -333,10 +333,10 @@ Partial Public Class OptionForm
                                                 ElseIf txtMeasure1.Text = STR_COMBOX_TEXT1 And txtMeasure2.Text <> STR_COMBOX_TEXT1 Then
                                                     ' Keeps the part before "=" from the row and
                                                     ' replaces only the part after it: "1=100" with
-                                                    ' txtMeasure2 "50" gives "1=50". The row text must
-                                                    ' contain "=". Without it, Left gets a length of -1
-                                                    ' and throws, and the Catch ends the whole pass.
-                                                    strLayout = Microsoft.VisualBasic.Left(.Item(i).Text, InStr(.Item(i).Text, "=", CompareMethod.Binary) - 1) & "=" & txtMeasure2.Text
+                                                    ' txtMeasure2 "50" gives "1=50". If the row text
+                                                    ' has no "=", all of it is kept before the new
+                                                    ' right part.
+                                                    strLayout = Split(.Item(i).Text, "=")(0) & "=" & txtMeasure2.Text
                                                     .Item(i).Text = strLayout
                                                 ElseIf txtMeasure1.Text <> STR_COMBOX_TEXT1 And txtMeasure2.Text = STR_COMBOX_TEXT1 Then
                                                     ' Keeps the part after the first "=" from the row:
@@ -372,11 +372,11 @@ Partial Public Class OptionForm
                                                         strLayout = Format(Val(txtOffsetX.Text), "0.00") & "," & Format(Val(txtOffsetY.Text), "0.00")
                                                         .Item(i).Text = strLayout
                                                     ElseIf txtOffsetX.Text = STR_COMBOX_TEXT1 And txtOffsetY.Text <> STR_COMBOX_TEXT1 Then
-                                                        ' Takes from the left as many characters as follow
-                                                        ' the comma, so "1.50,2.25" gives "1.50". Text with
-                                                        ' no comma, such as "Center", comes back whole and
-                                                        ' is turned into "0.00" below.
-                                                        strCell = Microsoft.VisualBasic.Left(.Item(i).Text, Len(.Item(i).Text) - InStr(.Item(i).Text, ",", CompareMethod.Binary))
+                                                        ' Takes everything before the first comma, so
+                                                        ' "12.50,2.25" gives "12.50". Text with no comma,
+                                                        ' such as "Center", comes back whole and is turned
+                                                        ' into "0.00" below.
+                                                        strCell = Split(.Item(i).Text, ",")(0)
                                                         If strCell = "Center" Then
                                                             strCell = "0.00"
                                                         End If
@@ -420,8 +420,10 @@ Partial Public Class OptionForm
                                                 strLayout = "---"
                                             End If
                                             .Item(i).Text = strLayout
-                                            strLayout = Nothing
                                         End If
+                                        ' Cleared in every state, so that case 13 sees no value
+                                        ' left from an earlier column.
+                                        strLayout = Nothing
 
                                     Case 13
                                         ' And binds tighter than Or, so this reads as (no

@@ -99,22 +99,22 @@ Partial Public Class OptionForm
 
                 With txtView1
                     .Visible = True
-                    ' GetSetting falls back to the box's current text when nothing is stored. CSng
-                    ' throws on text that is not numeric, such as an empty box. "0.######" trims
+                    ' GetSetting falls back to the box's current text when nothing is stored. Val
+                    ' gives 0 for text that is not numeric, such as an empty box. "0.######" trims
                     ' trailing zeros: "12.50" gives "12.5", "25" gives "25".
-                    .Text = Format(CSng(GetSetting(Application.ProductName, "ScriptSetting", "WindowLeftX", txtView1.Text)), "0.######")
+                    .Text = Format(Val(GetSetting(Application.ProductName, "ScriptSetting", "WindowLeftX", txtView1.Text)), "0.######")
                 End With
                 With txtView3
                     .Visible = True
-                    .Text = Format(CSng(GetSetting(Application.ProductName, "ScriptSetting", "WindowLeftY", txtView3.Text)), "0.######")
+                    .Text = Format(Val(GetSetting(Application.ProductName, "ScriptSetting", "WindowLeftY", txtView3.Text)), "0.######")
                 End With
                 With txtView2
                     .Visible = True
-                    .Text = Format(CSng(GetSetting(Application.ProductName, "ScriptSetting", "WindowRightX", txtView2.Text)), "0.######")
+                    .Text = Format(Val(GetSetting(Application.ProductName, "ScriptSetting", "WindowRightX", txtView2.Text)), "0.######")
                 End With
                 With txtView4
                     .Visible = True
-                    .Text = Format(CSng(GetSetting(Application.ProductName, "ScriptSetting", "WindowRightY", txtView4.Text)), "0.######")
+                    .Text = Format(Val(GetSetting(Application.ProductName, "ScriptSetting", "WindowRightY", txtView4.Text)), "0.######")
                 End With
             Case Else
                 Label25.Visible = False

@@ -27,6 +27,41 @@ Public Class SettingsTests
         Assert.Contains("monochrome.ctb", sTables)
     End Sub
 
+    ' A convert format that the chosen CAD cannot write keeps the focus and its message;
+    ' window mode with no saved corner and an empty corner box shows a corner of 0.
+    <Fact>
+    Public Sub DefaultsDialogChecksTheFormatAndTheWindowCorners()
+        Dim sError As String = "", sCorner As String = "", bFocused As Boolean = False
+        Dim err As Exception = Nothing
+        Using f As Form1 = MainWindow()
+            SaveSetting("Scripter", STR_REG_ACLT, "Select ACLT", CStr(LT2004))
+            If GetSetting("Scripter", STR_REG_SCR, "WindowLeftX", "?") <> "?" Then DeleteSetting("Scripter", STR_REG_SCR, "WindowLeftX")
+            WhenShown(Of OptionForm)(Sub(o)
+                                         Try
+                                             o.TabControl1.SelectedTab = o.tabScript2
+                                             o.cmbData.Focus()
+                                             o.cmbData.Text = "AutoCAD 2018"
+                                             o.TabControl1.SelectedTab = o.tabScript1
+                                             bFocused = o.cmbData.Focused
+                                             sError = o.ErrorProvider1.GetError(o.cmbData)
+                                             o.cmbData.Text = "AutoCAD 2004"
+                                             o.TabControl1.SelectedTab = o.tabScript1
+                                             o.txtView1.Text = ""
+                                             o.ComboBox4.Text = "窓"
+                                             sCorner = o.txtView1.Text
+                                         Catch ex As Exception
+                                             err = ex
+                                         End Try
+                                         o.Button2.PerformClick()
+                                     End Sub)
+            f.mnuDefault.PerformClick()
+        End Using
+        Assert.True(bFocused)
+        Assert.Contains("以外は、選択できません。", sError)
+        Assert.Null(err)
+        Assert.Equal("0", sCorner)
+    End Sub
+
     <Fact>
     Public Sub EditOfTwoSelectedRowsWritesBothRows()
         Dim sDir As String = MakeDrawings("ScripterSelect")
@@ -47,6 +82,52 @@ Public Class SettingsTests
                 Assert.Equal("横", item.SubItems(6).Text)
             Next
         End Using
+    End Sub
+
+    ' Three selected rows: what differs shows as mixed and stays in each row, what is entered is written to each.
+    <Fact>
+    Public Sub EditOfRowsThatDifferKeepsEachRowsOwnPart()
+        Dim sDir As String = MakeDrawings("ScripterMixedRows")
+        Dim sRows(2) As String, iBoxes As Integer
+        Dim replaceState As CheckState
+        File.Copy(Path.Combine(sDir, "a.dxf"), Path.Combine(sDir, "c.dxf"))
+        SaveSetting("Scripter", STR_REG_OPT, "SelectScript", "1")
+        Using f As Form1 = MainWindow()
+            f.AddFiles(New String() {Path.Combine(sDir, "a.dxf"), Path.Combine(sDir, "b.dwg"), Path.Combine(sDir, "c.dxf")})
+            Dim sCols(,) As String = {{"Layout1", "Fit", "12.50,3.00", "有効"}, {"Model", "1=100", "1.00,3.00", "無効"}, {"Model", "1=100", "1.00,3.00", "無効"}}
+            For i As Integer = 0 To 2
+                f.ListView1.Items(i).SubItems(2).Text = sCols(i, 0)
+                f.ListView1.Items(i).SubItems(9).Text = sCols(i, 1)
+                f.ListView1.Items(i).SubItems(10).Text = sCols(i, 2)
+                f.ListView1.Items(i).SubItems(19).Text = sCols(i, 3)
+                f.ListView1.Items(i).Selected = True
+            Next
+            WhenShown(Of OptionForm)(Sub(o)
+                                         o.CheckBox4.CheckState = CheckState.Indeterminate
+                                         o.CheckBox11.CheckState = CheckState.Checked
+                                         o.RadioButton19.Checked = True
+                                         o.CheckBox7.CheckState = CheckState.Checked
+                                         o.txtMeasure2.Text = "50"
+                                         o.CheckBox8.CheckState = CheckState.Checked
+                                         o.txtOffsetY.Text = "7"
+                                         o.Button1.PerformClick()
+                                     End Sub)
+            iBoxes = MessageBoxesDuring(Sub() f.mnuSelect.PerformClick())
+            For i As Integer = 0 To 2
+                sRows(i) = String.Join("/", Array.ConvertAll(New Integer() {9, 10, 13}, Function(c) f.ListView1.Items(i).SubItems(c).Text))
+            Next
+            SaveSetting("Scripter", STR_REG_OPT, "SelectScript", "4")
+            WhenShown(Of OptionForm)(Sub(o)
+                                         replaceState = o.chkTextREP1.CheckState
+                                         o.Button2.PerformClick()
+                                     End Sub)
+            f.mnuSelect.PerformClick()
+        End Using
+        SaveSetting("Scripter", STR_REG_OPT, "SelectScript", "1")
+        Assert.Equal(0, iBoxes)
+        Assert.StartsWith("Fit=50/12.50,7.00/隠線処理する|", sRows(0))
+        Assert.StartsWith("1=50/1.00,7.00/", sRows(1))
+        Assert.Equal(CheckState.Indeterminate, replaceState)
     End Sub
 
     <Fact>
