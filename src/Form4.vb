@@ -175,7 +175,7 @@ Public Class Form4
 
                     attributes.SetRemapTable(cm)
 
-                    e.Graphics.DrawImage(Img, New Rectangle(0, 29, W, H), 0, 0, Img.Width, Img.Height, GraphicsUnit.Pixel, attributes)
+                    e.Graphics.DrawImage(Img, New Rectangle(0, 28, W, H), 0, 0, Img.Width, Img.Height, GraphicsUnit.Pixel, attributes)
                 Else
                     e.Graphics.DrawImage(Img, 0, 28, W, H)   'イメージ表示
                 End If
@@ -192,6 +192,7 @@ Public Class Form4
                 PictureBox1.Height = Me.Height - 6
 
                 Img.Dispose()
+                attributes.Dispose()
             Else
                 Label1.Visible = True
             End If
@@ -360,20 +361,20 @@ Public Class Form4
             ' The saved image is FileImage as loaded, without the preview's rotation or inversion.
             Dim img As New Bitmap(FileImage)
 
-            ' The format follows the chosen filter, not any extension typed in the name, and the
-            ' filter's extension is always appended.
+            ' The format follows the chosen filter, not any extension typed in the name. The
+            ' dialog has already added the filter's extension to a name typed without one.
             Select Case dlg.FilterIndex
                 Case 1
                     '(.bmp;*.dib)
-                    img.Save(dlg.FileName & ".bmp", ImageFormat.Bmp)
+                    img.Save(dlg.FileName, ImageFormat.Bmp)
                 Case 2
                     '(.jpg;*.jpeg)
-                    img.Save(dlg.FileName & ".jpg", ImageFormat.Jpeg)
+                    img.Save(dlg.FileName, ImageFormat.Jpeg)
                 Case 3
                     '(.thi;*.tiff)
-                    img.Save(dlg.FileName & ".tif", ImageFormat.Tiff)
+                    img.Save(dlg.FileName, ImageFormat.Tiff)
                 Case Else
-                    img.Save(dlg.FileName & ".bmp", ImageFormat.Bmp)
+                    img.Save(dlg.FileName, ImageFormat.Bmp)
             End Select
 
             img.Dispose()

@@ -389,6 +389,8 @@ Chk_NOP:
             Dim A As String()
             Dim chk As Boolean
             For y As Integer = 1 To Str.GetUpperBound(0)
+                ' One slot for each listing, however many plotter files the pattern found.
+                ReDim Preserve strGetText(cnt)
                 chk = False
                 A = Str(y).Split(ControlChars.Cr)
                 For X As Integer = 1 To A.GetUpperBound(0)
@@ -419,6 +421,10 @@ Chk_NOP:
                 strFileName = GetSetting(Application.ProductName, "Plotters", AC_Version & ":" & cmbProfile.Text & ":" & ComboBox1.Text, "?")
                 If strFileName <> "?" Then
                     Str = strFileName.Split(";"c)
+                    ' The list starts again from the placeholder, as in Comb1Chg, so a second
+                    ' click does not add the sizes twice.
+                    ComboBox3.Items.Clear()
+                    ComboBox3.Items.Add("---")
                     ComboBox3.Items.AddRange(Str)
                     If ComboBox3.Items.Count >= 2 Then
                         ComboBox3.SelectedIndex = 1

@@ -53,13 +53,18 @@ End Module
 Module Dialogs
     ' Acts on the dialog of type T once a modal call has shown it (as a user would, then clicks on).
     Public Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
+        WhenShown(Function(fm) TypeOf fm Is T, Sub(fm) act(CType(fm, T)))
+    End Sub
+
+    ' The same for the first shown form that isIt picks (a dialog of the runtime's own, by its type name).
+    Public Sub WhenShown(ByVal isIt As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         Dim tm As New Timer()
         tm.Interval = 300
         AddHandler tm.Tick, Sub()
                                 For Each fm As Form In Application.OpenForms
-                                    If TypeOf fm Is T AndAlso fm.Visible Then
+                                    If isIt(fm) AndAlso fm.Visible Then
                                         tm.Stop()
-                                        act(CType(fm, T))
+                                        act(fm)
                                         Exit For
                                     End If
                                 Next
