@@ -117,12 +117,12 @@ Public Class ImageMenuItem
             e.Graphics.FillRectangle(SystemBrushes.Menu, e.Bounds)
             foreColor = SystemColors.MenuText
         Else
-            ' In the Office97 style with an icon or check, the highlight starts at x = 20 and
-            ' leaves the icon column unhighlighted.
+            ' In the Office97 style with an icon or check, the highlight starts 20 pixels into
+            ' the item and leaves the icon column unhighlighted.
             If _menuStyle = MenuStyle.Normal OrElse (_image Is Nothing And Not Checked) Then
                 e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
             Else
-                e.Graphics.FillRectangle(SystemBrushes.Highlight, selectedColorLeft, _
+                e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds.Left + selectedColorLeft, _
                     e.Bounds.Top, e.Bounds.Width - selectedColorLeft, e.Bounds.Height)
             End If
             foreColor = SystemColors.HighlightText
@@ -238,12 +238,16 @@ Public Class ImageMenuItem
             If (e.State And DrawItemState.Disabled) <> 0 Then
                 ' The glyph is drawn black on white; the remap turns black into the given
                 ' colour and white into transparent.
+                Dim lightAttributes As ImageAttributes = CreateImageAttributes(SystemColors.ControlLightLight)
                 e.Graphics.DrawImage(tmpBitmap, New Rectangle(x + 1, y + 1, tmpBitmap.Width, tmpBitmap.Height), _
-                    0, 0, tmpBitmap.Width, tmpBitmap.Height, GraphicsUnit.Pixel, CreateImageAttributes(SystemColors.ControlLightLight))
+                    0, 0, tmpBitmap.Width, tmpBitmap.Height, GraphicsUnit.Pixel, lightAttributes)
+                lightAttributes.Dispose()
             End If
 
+            Dim attributes As ImageAttributes = CreateImageAttributes(foreColor)
             e.Graphics.DrawImage(tmpBitmap, New Rectangle(x, y, tmpBitmap.Width, tmpBitmap.Height), _
-                0, 0, tmpBitmap.Width, tmpBitmap.Height, GraphicsUnit.Pixel, CreateImageAttributes(foreColor))
+                0, 0, tmpBitmap.Width, tmpBitmap.Height, GraphicsUnit.Pixel, attributes)
+            attributes.Dispose()
 
             g.Dispose()
             tmpBitmap.Dispose()

@@ -226,13 +226,14 @@ Module Module1
                         sNewText = Left(sNewText, e1) & StrDup(3, ".")
                         e2 = sNewfolder & sNewText & sOldPath
                         d = g.MeasureString(e2, .Font)
-                    Loop While d.Width > .Width
+                    Loop While d.Width > .Width And e1 > 0
                     NewText = e2
                     If Not IsNothing(ftooltip) Then ftooltip.SetToolTip(obj, OldText)
                 Else
                     NewText = OldText
                     If Not IsNothing(ftooltip) Then ftooltip.SetToolTip(obj, "")
                 End If
+                g.Dispose()
             End With
             Fontshort = True
         Catch err As Exception
@@ -637,6 +638,7 @@ Finish:
             RegTree = Microsoft.Win32.Registry.CurrentUser
             RegTree = RegTree.OpenSubKey("Software\VB and VBA Program Settings\" & Application.ProductName)
             If Not IsNothing(RegTree) Then
+                RegTree.Close()
                 Dim Reg() As String = Split(GetSetting(Application.ProductName, STR_REG_APP, "ScripterVersion", "0"), ".")
                 If UBound(Reg) < 3 Then
                     DeleteSetting(Application.ProductName)
@@ -897,10 +899,14 @@ MsgError:
                                         End If
                                     Next
                                     j = 0
+                                    If Not IsNothing(RegTreeSP) Then RegTreeSP.Close()
+                                    RegTreeAutoDeskPro.Close()
                                 End If
                             Next
+                            RegTreeAutoDesk.Close()
                         End If
                     Next
+                    RegTreeAuto.Close()
                 End If
             Next
 

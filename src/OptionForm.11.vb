@@ -154,7 +154,6 @@ Partial Public Class OptionForm
          ComboBox12.Validated, _
          ComboBox13.Validated, _
          ComboBox16.Validated, _
-         cmbLayout.Validated, _
          cmbFile1.Validated, _
          cmbFile2.Validated, _
          cmbTextReplace3.Validated, _

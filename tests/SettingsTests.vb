@@ -28,11 +28,13 @@ Public Class SettingsTests
     End Sub
 
     ' A convert format that the chosen CAD cannot write keeps the focus and its message;
-    ' window mode with no saved corner and an empty corner box shows a corner of 0.
+    ' window mode with no saved corner and an empty corner box shows a corner of 0;
+    ' a folder whose file name alone is wider than its box is shortened before that name.
     <Fact>
     Public Sub DefaultsDialogChecksTheFormatAndTheWindowCorners()
         Dim sError As String = "", sCorner As String = "", bFocused As Boolean = False
-        Dim err As Exception = Nothing
+        Dim err As Exception = Nothing, sShort As String = "", iBoxes As Integer
+        Dim sName As String = New String("x"c, 200) & ".pc3"
         Using f As Form1 = MainWindow()
             SaveSetting("Scripter", STR_REG_ACLT, "Select ACLT", CStr(LT2004))
             If GetSetting("Scripter", STR_REG_SCR, "WindowLeftX", "?") <> "?" Then DeleteSetting("Scripter", STR_REG_SCR, "WindowLeftX")
@@ -49,13 +51,16 @@ Public Class SettingsTests
                                              o.txtView1.Text = ""
                                              o.ComboBox4.Text = "窓"
                                              sCorner = o.txtView1.Text
+                                             Fontshort(o.txtPrinterFolder, "C:\Plotters\" & sName, sShort)
                                          Catch ex As Exception
                                              err = ex
                                          End Try
                                          o.Button2.PerformClick()
                                      End Sub)
-            f.mnuDefault.PerformClick()
+            iBoxes = MessageBoxesDuring(Sub() f.mnuDefault.PerformClick())
         End Using
+        Assert.Equal(0, iBoxes)
+        Assert.Equal("C:\...\" & sName, sShort)
         Assert.True(bFocused)
         Assert.Contains("以外は、選択できません。", sError)
         Assert.Null(err)
