@@ -118,8 +118,8 @@ Public Class SettingsTests
                                          o.Button1.PerformClick()
                                      End Sub)
             iBoxes = MessageBoxesDuring(Sub() f.mnuSelect.PerformClick())
-            For i As Integer = 0 To 2
-                sRows(i) = String.Join("/", Array.ConvertAll(New Integer() {9, 10, 13}, Function(c) f.ListView1.Items(i).SubItems(c).Text))
+            For Each item As ListViewItem In f.ListView1.Items
+                sRows(item.Index) = String.Join("/", Array.ConvertAll(New Integer() {9, 10, 13}, Function(c) item.SubItems(c).Text))
             Next
             SaveSetting("Scripter", STR_REG_OPT, "SelectScript", "4")
             WhenShown(Of OptionForm)(Sub(o)
