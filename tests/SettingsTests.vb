@@ -47,7 +47,6 @@ Public Class SettingsTests
                                              bFocused = o.cmbData.Focused
                                              sError = o.ErrorProvider1.GetError(o.cmbData)
                                              o.cmbData.Text = "AutoCAD 2004"
-                                             o.TabControl1.SelectedTab = o.tabScript1
                                              o.txtView1.Text = ""
                                              o.ComboBox4.Text = "窓"
                                              sCorner = o.txtView1.Text
