@@ -9,7 +9,7 @@ Public Class Form6
         '初期化処理は InitializeComponent() 呼び出しの後に記述します。
     End Sub
 
-    Private Const SECTION As String = "ScriptSetting"
+    Private Const SECTION As String = STR_REG_SCR
 
     '-----------------------------------------------------------------------
     ' 保存されている印刷スタンプの設定を読み込む
