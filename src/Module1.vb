@@ -693,7 +693,7 @@ Finish:
         Dim RegTreeAuto As Microsoft.Win32.RegistryKey = Nothing
         Dim RegTreeAutoDesk As Microsoft.Win32.RegistryKey = Nothing
 
-        Dim ProfilesFolder As String, strKeys() As String, strAutoCADVer As String
+        Dim strKeys() As String, strAutoCADVer As String
 
         Try
             If (CADVersion < 0) OrElse (CADVersion > UBound(strProduct)) Then
