@@ -316,7 +316,7 @@ Public Class PrintScript
         Dim RadOnlyFilesCunt As Integer = 0
 
         For Each Sepone In SCRSetting
-            Res = Split(Sepone, "^/';")
+            Res = Split(Sepone, STR_CMD_SEPARATOR)
 
             iCnt = 0
             For Each SepBlkF In Res  '実行モード、フォルダパス、保存先、保存形式の順
@@ -596,7 +596,7 @@ Public Class PrintScript
 
         Dim treww As New Text.StringBuilder
         For Each Sepone In SCRSetting
-            sCut = Split(Sepone, "^/';")
+            sCut = Split(Sepone, STR_CMD_SEPARATOR)
 
             iCnt = 0
             For Each SepBlkF In sCut  '実行モード、フォルダパス、時間、表示範囲の順
@@ -860,7 +860,7 @@ Public Class PrintScript
         End If
 
         For Each Sepone In SCRSetting
-            sCut = Split(Sepone, "^/';")
+            sCut = Split(Sepone, STR_CMD_SEPARATOR)
 
             iCnt = 0
             For Each SepBlkF In sCut
@@ -1628,7 +1628,7 @@ Public Class PrintScript
         Dim RadOnlyFiles() As String = Nothing
         Dim RadOnlyFilesCunt As Integer = 0
         For Each Sepone In SCRSetting
-            sCut = Split(Sepone, "^/';")
+            sCut = Split(Sepone, STR_CMD_SEPARATOR)
 
             iCnt = 0
 
@@ -1930,7 +1930,7 @@ Public Class PrintScript
         Dim Line2Om As Boolean
 
         For Each Sepone In SCRSetting
-            sCut = Split(Sepone, "^/';")
+            sCut = Split(Sepone, STR_CMD_SEPARATOR)
 
             iCnt = 0
             LineOm = False
