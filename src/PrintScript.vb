@@ -213,7 +213,7 @@ Public Class PrintScript
                         "SDI" & vbNewLine & _
                         ";0 = オンにします  1 = オフにします" & vbNewLine & _
                         "0" & vbNewLine & _
-                        ";このコメントは部数設定のためのフラグ" & vbNewLine & sAdditionText
+                        STR_FLG_COMM & sAdditionText
 
         ' PrintScript turns plot stamping on at the head of the body, so this turns it off again
         ' just before the final CLOSE or QUIT.
