@@ -475,54 +475,54 @@ Public Class PrintScript
                         ' DXF choices answer the format, then the version, then 16 for the
                         ' precision prompt. Unknown text falls back to "2000".
                         Select Case CADText
-                            Case "DXF 2000"
+                            Case STR_CADDXF2000
                                 Reses = "DXF" & vbNewLine & _
                                         "V" & vbNewLine & _
                                         "2000" & vbNewLine & _
                                         "16"
-                            Case "DXF 2004"
+                            Case STR_CADDXF2004
                                 Reses = "DXF" & vbNewLine & _
                                         "V" & vbNewLine & _
                                         "2004" & vbNewLine & _
                                         "16"
-                            Case "DXF 2007"
+                            Case STR_CADDXF2007
                                 Reses = "DXF" & vbNewLine & _
                                          "V" & vbNewLine & _
                                          "2007" & vbNewLine & _
                                          "16"
-                            Case "DXF 2010"
+                            Case STR_CADDXF2010
                                 Reses = "DXF" & vbNewLine & _
                                          "V" & vbNewLine & _
                                          "2010" & vbNewLine & _
                                          "16"
-                            Case "DXF 2013"
+                            Case STR_CADDXF2013
                                 Reses = "DXF" & vbNewLine & _
                                          "V" & vbNewLine & _
                                          "2013" & vbNewLine & _
                                          "16"
-                            Case "DXF 2016"
+                            Case STR_CADDXF2016
                                 Reses = "DXF" & vbNewLine & _
                                          "V" & vbNewLine & _
                                          "2016" & vbNewLine & _
                                          "16"
-                            Case "DXF 2019"
+                            Case STR_CADDXF2019
                                 Reses = "DXF" & vbNewLine & _
                                          "V" & vbNewLine & _
                                          "2019" & vbNewLine & _
                                          "16"
-                            Case "AutoCAD 2000"
+                            Case STR_CAD2000
                                 Reses = "2000"
-                            Case "AutoCAD 2004"
+                            Case STR_CAD2004
                                 Reses = "2004"
-                            Case "AutoCAD 2007"
+                            Case STR_CAD2007
                                 Reses = "2007"
-                            Case "AutoCAD 2010"
+                            Case STR_CAD2010
                                 Reses = "2010"
-                            Case "AutoCAD 2013"
+                            Case STR_CAD2013
                                 Reses = "2013"
-                            Case "AutoCAD 2016"
+                            Case STR_CAD2016
                                 Reses = "2016"
-                            Case "AutoCAD 2019"
+                            Case STR_CAD2019
                                 Reses = "2019"
                             Case Else
                                 Reses = "2000"
