@@ -331,69 +331,69 @@ Public Class PrintScript
                             ' below. Pairs 4/5 to 12/13 are rejected at or below 5, 8, 11, 14, 17,
                             ' or when in 21 up to 23, 26, 29, 32, 35 respectively. Pairs 22/23 to
                             ' 32/33 use the same limits, and other modes pass unchecked.
-                            Case 0, 1
+                            Case DWG2000, DWG2000L
                                 '何もしない
-                            Case 2, 3
+                            Case DWG2004, DWG2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
-                            Case 4, 5
+                            Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 6, 7
+                            Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 8, 9
+                            Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 10, 11
+                            Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 12, 13
+                            Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
-                            Case 20, 21
+                            Case DXF2000, DXF2000L
                                 '何もしない
-                            Case 22, 23
+                            Case DXF2004, DXF2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
-                            Case 24, 25
+                            Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 26, 27
+                            Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 28, 29
+                            Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 30, 31
+                            Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 32, 33
+                            Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
@@ -402,7 +402,7 @@ Public Class PrintScript
                         End Select
                         ' Modes below 20 are DWG and 20 and up are DXF. SepFExt carries into the
                         ' next field and is appended to every path there.
-                        If ScrCode < 20 Then        'DWGのScript
+                        If ScrCode < DXF2000 Then        'DWGのScript
                             SepFExt = ".dwg"            '拡張子分ける
                         Else
                             SepFExt = ".dxf"            'DXFのScript
@@ -605,76 +605,76 @@ Public Class PrintScript
                     Case 0
                         ScrCode = CInt(CADText)
                         Select Case ScrCode
-                            Case 0, 1
+                            Case DWG2000, DWG2000L
                                 '何もしない
-                            Case 2, 3
+                            Case DWG2004, DWG2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
-                            Case 4, 5
+                            Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 6, 7
+                            Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 8, 9
+                            Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 10, 11
+                            Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 12, 13
+                            Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
-                            Case 20, 21
+                            Case DXF2000, DXF2000L
                                 '何もしない
-                            Case 22, 23
+                            Case DXF2004, DXF2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
-                            Case 24, 25
+                            Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 26, 27
+                            Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 28, 29
+                            Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 30, 31
+                            Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 32, 33
+                            Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
                         End Select
-                        If ScrCode < 20 Then        'DWGのScript
+                        If ScrCode < DXF2000 Then        'DWGのScript
                             SepFExt = ".dwg"            '拡張子分ける
                         Else
                             SepFExt = ".dxf"            'DXFのScript
@@ -871,79 +871,79 @@ Public Class PrintScript
                         ' Reses keeps the target version for the SAVEAS in field 14. Pairs 0/1 and
                         ' 20/21 give "2000", and each following pair steps through 2004 to 2019.
                         Select Case ScrCode
-                            Case 0, 1
+                            Case DWG2000, DWG2000L
                                 Reses = "2000"
-                            Case 2, 3
+                            Case DWG2004, DWG2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                                 Reses = "2004"
-                            Case 4, 5
+                            Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2007"
-                            Case 6, 7
+                            Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2010"
-                            Case 8, 9
+                            Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2013"
-                            Case 10, 11
+                            Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2016"
-                            Case 12, 13
+                            Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2019"
-                            Case 20, 21
+                            Case DXF2000, DXF2000L
                                 Reses = "2000"
-                            Case 22, 23
+                            Case DXF2004, DXF2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                                 Reses = "2004"
-                            Case 24, 25
+                            Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2007"
-                            Case 26, 27
+                            Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2010"
-                            Case 28, 29
+                            Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2013"
-                            Case 30, 31
+                            Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2016"
-                            Case 32, 33
+                            Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
@@ -951,7 +951,7 @@ Public Class PrintScript
                                 Reses = "2019"
                         End Select
 
-                        If ScrCode < 20 Then        'DWGのScript
+                        If ScrCode < DXF2000 Then        'DWGのScript
                             SepFExt = ".dwg"            '拡張子分ける
                         Else
                             SepFExt = ".dxf"            'DXFのScript
@@ -1638,76 +1638,76 @@ Public Class PrintScript
                     Case 0  '実行モード
                         ScrCode = CInt(CADText)
                         Select Case ScrCode
-                            Case 0, 1
+                            Case DWG2000, DWG2000L
                                 '何もしない
-                            Case 2, 3
+                            Case DWG2004, DWG2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
-                            Case 4, 5
+                            Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 6, 7
+                            Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 8, 9
+                            Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 10, 11
+                            Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 12, 13
+                            Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
-                            Case 20, 21
+                            Case DXF2000, DXF2000L
                                 '何もしない
-                            Case 22, 23
+                            Case DXF2004, DXF2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
-                            Case 24, 25
+                            Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 26, 27
+                            Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 28, 29
+                            Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 30, 31
+                            Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 32, 33
+                            Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
                         End Select
-                        If ScrCode < 20 Then        'DWGのScript
+                        If ScrCode < DXF2000 Then        'DWGのScript
                             SepFExt = ".dwg"            '拡張子分ける
                         Else
                             SepFExt = ".dxf"            'DXFのScript
@@ -1812,33 +1812,33 @@ Public Class PrintScript
                         ' DXF adds V, the version and one extra empty line. A mode outside the
                         ' listed pairs writes SAVEAS with no format line.
                         Select Case ScrCode
-                            Case 0, 1
+                            Case DWG2000, DWG2000L
                                 Resb = Resb & "2000" & vbNewLine
-                            Case 2, 3
+                            Case DWG2004, DWG2004L
                                 Resb = Resb & "2004" & vbNewLine
-                            Case 4, 5
+                            Case DWG2007, DWG2007L
                                 Resb = Resb & "2007" & vbNewLine
-                            Case 6, 7
+                            Case DWG2010, DWG2010L
                                 Resb = Resb & "2010" & vbNewLine
-                            Case 8, 9
+                            Case DWG2013, DWG2013L
                                 Resb = Resb & "2013" & vbNewLine
-                            Case 10, 11
+                            Case DWG2016, DWG2016L
                                 Resb = Resb & "2016" & vbNewLine
-                            Case 12, 13
+                            Case DWG2019, DWG2019L
                                 Resb = Resb & "2019" & vbNewLine
-                            Case 20, 21
+                            Case DXF2000, DXF2000L
                                 Resb = Resb & "DXF" & vbNewLine & "V" & vbNewLine & "2000" & vbNewLine & vbNewLine
-                            Case 22, 23
+                            Case DXF2004, DXF2004L
                                 Resb = Resb & "DXF" & vbNewLine & "V" & vbNewLine & "2004" & vbNewLine & vbNewLine
-                            Case 24, 25
+                            Case DXF2007, DXF2007L
                                 Resb = Resb & "DXF" & vbNewLine & "V" & vbNewLine & "2007" & vbNewLine & vbNewLine
-                            Case 26, 27
+                            Case DXF2010, DXF2010L
                                 Resb = Resb & "DXF" & vbNewLine & "V" & vbNewLine & "2010" & vbNewLine & vbNewLine
-                            Case 28, 29
+                            Case DXF2013, DXF2013L
                                 Resb = Resb & "DXF" & vbNewLine & "V" & vbNewLine & "2013" & vbNewLine & vbNewLine
-                            Case 30, 31
+                            Case DXF2016, DXF2016L
                                 Resb = Resb & "DXF" & vbNewLine & "V" & vbNewLine & "2016" & vbNewLine & vbNewLine
-                            Case 32, 33
+                            Case DXF2019, DXF2019L
                                 Resb = Resb & "DXF" & vbNewLine & "V" & vbNewLine & "2019" & vbNewLine & vbNewLine
                         End Select
 
@@ -1942,76 +1942,76 @@ Public Class PrintScript
                     Case 0  '実行モード
                         ScrCode = CInt(CADText)
                         Select Case ScrCode
-                            Case 0, 1
+                            Case DWG2000, DWG2000L
                                 '何もしない
-                            Case 2, 3
+                            Case DWG2004, DWG2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
-                            Case 4, 5
+                            Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 6, 7
+                            Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 8, 9
+                            Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 10, 11
+                            Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 12, 13
+                            Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
-                            Case 20, 21
+                            Case DXF2000, DXF2000L
                                 '何もしない
-                            Case 22, 23
+                            Case DXF2004, DXF2004L
                                 If AutoCADVersion <= 2 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
-                            Case 24, 25
+                            Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 26, 27
+                            Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 28, 29
+                            Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 30, 31
+                            Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
                                 If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
-                            Case 32, 33
+                            Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
                                 If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
                         End Select
-                        If ScrCode < 20 Then        'DWGのScript
+                        If ScrCode < DXF2000 Then        'DWGのScript
                             SepFExt = ".dwg"            '拡張子分ける
                         Else
                             SepFExt = ".dxf"            'DXFのScript
@@ -2247,33 +2247,33 @@ Public Class PrintScript
                         ' FileSizeScript.
                         Reses4 = Reses4 & "SAVEAS" & vbNewLine
                         Select Case ScrCode
-                            Case 0, 1
+                            Case DWG2000, DWG2000L
                                 Reses4 = Reses4 & "2000" & vbNewLine
-                            Case 2, 3
+                            Case DWG2004, DWG2004L
                                 Reses4 = Reses4 & "2004" & vbNewLine
-                            Case 4, 5
+                            Case DWG2007, DWG2007L
                                 Reses4 = Reses4 & "2007" & vbNewLine
-                            Case 6, 7
+                            Case DWG2010, DWG2010L
                                 Reses4 = Reses4 & "2010" & vbNewLine
-                            Case 8, 9
+                            Case DWG2013, DWG2013L
                                 Reses4 = Reses4 & "2013" & vbNewLine
-                            Case 10, 11
+                            Case DWG2016, DWG2016L
                                 Reses4 = Reses4 & "2016" & vbNewLine
-                            Case 12, 13
+                            Case DWG2019, DWG2019L
                                 Reses4 = Reses4 & "2019" & vbNewLine
-                            Case 20, 21
+                            Case DXF2000, DXF2000L
                                 Reses4 = Reses4 & "DXF" & vbNewLine & "V" & vbNewLine & "2000" & vbNewLine & vbNewLine
-                            Case 22, 23
+                            Case DXF2004, DXF2004L
                                 Reses4 = Reses4 & "DXF" & vbNewLine & "V" & vbNewLine & "2004" & vbNewLine & vbNewLine
-                            Case 24, 25
+                            Case DXF2007, DXF2007L
                                 Reses4 = Reses4 & "DXF" & vbNewLine & "V" & vbNewLine & "2007" & vbNewLine & vbNewLine
-                            Case 26, 27
+                            Case DXF2010, DXF2010L
                                 Reses4 = Reses4 & "DXF" & vbNewLine & "V" & vbNewLine & "2010" & vbNewLine & vbNewLine
-                            Case 28, 29
+                            Case DXF2013, DXF2013L
                                 Reses4 = Reses4 & "DXF" & vbNewLine & "V" & vbNewLine & "2013" & vbNewLine & vbNewLine
-                            Case 30, 31
+                            Case DXF2016, DXF2016L
                                 Reses4 = Reses4 & "DXF" & vbNewLine & "V" & vbNewLine & "2016" & vbNewLine & vbNewLine
-                            Case 32, 33
+                            Case DXF2019, DXF2019L
                                 Reses4 = Reses4 & "DXF" & vbNewLine & "V" & vbNewLine & "2019" & vbNewLine & vbNewLine
                         End Select
 
