@@ -334,68 +334,68 @@ Public Class PrintScript
                             Case DWG2000, DWG2000L
                                 '何もしない
                             Case DWG2004, DWG2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                             Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
                             Case DXF2000, DXF2000L
                                 '何もしない
                             Case DXF2004, DXF2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                             Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
@@ -536,7 +536,7 @@ Public Class PrintScript
                         ' For AutoCADVersion 5 or 23 with ServicePack False, an empty line follows
                         ' each drawing's commands.
                         Select Case AutoCADVersion
-                            Case 5, 23
+                            Case LT2006, AD2006
                                 If SP = False Then
                                     Additinal &= vbNewLine
                                 End If
@@ -608,68 +608,68 @@ Public Class PrintScript
                             Case DWG2000, DWG2000L
                                 '何もしない
                             Case DWG2004, DWG2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                             Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
                             Case DXF2000, DXF2000L
                                 '何もしない
                             Case DXF2004, DXF2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                             Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
@@ -748,7 +748,7 @@ Public Class PrintScript
                         ' For AutoCADVersion 5 or 23 with ServicePack False, an empty line follows
                         ' each drawing.
                         Select Case AutoCADVersion     '文末に空白ラインが必要なバージョンなら
-                            Case 5, 23
+                            Case LT2006, AD2006
                                 If SP = False Then
                                     treww.Append(vbNewLine)
                                 End If
@@ -874,7 +874,7 @@ Public Class PrintScript
                             Case DWG2000, DWG2000L
                                 Reses = "2000"
                             Case DWG2004, DWG2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
@@ -882,38 +882,38 @@ Public Class PrintScript
                                 Reses = "2004"
                             Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2007"
                             Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2010"
                             Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2013"
                             Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2016"
                             Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2019"
                             Case DXF2000, DXF2000L
                                 Reses = "2000"
                             Case DXF2004, DXF2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
@@ -921,31 +921,31 @@ Public Class PrintScript
                                 Reses = "2004"
                             Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2007"
                             Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2010"
                             Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2013"
                             Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2016"
                             Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                                 Reses = "2019"
@@ -1102,7 +1102,7 @@ Public Class PrintScript
                                     CADText = "L"
                                 Case STR_VIEW
                                     ' The view name is quoted only for AutoCADVersion 2 and above.
-                                    If AutoCADVersion >= 2 Then
+                                    If AutoCADVersion >= LT2002 Then
                                         CADText = "V" & vbNewLine & paperflg(38) & """" & sSepw(1) & """"
                                     Else
                                         CADText = "V" & vbNewLine & paperflg(38) & sSepw(1)
@@ -1184,7 +1184,7 @@ Public Class PrintScript
                                 ' For AutoCADVersion 3 and above, the value maps to a shading
                                 ' mode. Below 3, only はい or いいえ for the whole field counts,
                                 ' written as Y or N.
-                                If AutoCADVersion >= 3 Then
+                                If AutoCADVersion >= LT2004 Then
                                     Select Case sSepw2(0)
                                         Case STR_YES, STR_SHADOW
                                             CADText = "H"
@@ -1194,7 +1194,7 @@ Public Class PrintScript
                                             CADText = "W"
                                         Case STR_RENDERING
                                             'レンダリングならシェーディング印刷の品質を選択できるようにする
-                                            If AutoCADVersion >= 21 Then
+                                            If AutoCADVersion >= AD2004 Then
                                                 CADText = "R" & vbNewLine & paperflg(14) & "N" & vbNewLine & paperflg(22) & "Q" & vbNewLine
 
                                                 If sSepw2.GetUpperBound(0) > 0 Then
@@ -1284,7 +1284,7 @@ Public Class PrintScript
                                                     ' The save sequence is SAVEAS, the version, an empty
                                                     ' line that keeps the name shown, Y to replace, then
                                                     ' CLOSE.
-                                                    Case 3 To 38
+                                                    Case LT2004 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "Y" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1293,7 +1293,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2004"
                                                 Select Case AutoCADVersion
-                                                    Case 6 To 20, 24 To 38
+                                                    Case LT2007 To LT2021, AD2007 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "Y" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1302,7 +1302,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2007"
                                                 Select Case AutoCADVersion
-                                                    Case 9 To 20, 27 To 38
+                                                    Case LT2010 To LT2021, AD2010 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "Y" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1311,7 +1311,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2010"
                                                 Select Case AutoCADVersion
-                                                    Case 12 To 20, 30 To 38
+                                                    Case LT2013 To LT2021, AD2013 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "Y" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1320,7 +1320,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2013"
                                                 Select Case AutoCADVersion
-                                                    Case 15 To 20, 33 To 38
+                                                    Case LT2016 To LT2021, AD2016 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "Y" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1329,7 +1329,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2016"
                                                 Select Case AutoCADVersion
-                                                    Case 18 To 20, 36 To 38
+                                                    Case LT2019 To LT2021, AD2019 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "Y" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1362,7 +1362,7 @@ Public Class PrintScript
                                         Select Case Reses
                                             Case "2000"
                                                 Select Case AutoCADVersion
-                                                    Case 3 To 38
+                                                    Case LT2004 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "N" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1371,7 +1371,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2004"
                                                 Select Case AutoCADVersion
-                                                    Case 6 To 20, 24 To 38
+                                                    Case LT2007 To LT2021, AD2007 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "N" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1380,7 +1380,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2007"
                                                 Select Case AutoCADVersion
-                                                    Case 9 To 20, 27 To 38
+                                                    Case LT2010 To LT2021, AD2010 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "N" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1389,7 +1389,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2010"
                                                 Select Case AutoCADVersion
-                                                    Case 12 To 20, 30 To 38
+                                                    Case LT2013 To LT2021, AD2013 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "N" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1398,7 +1398,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2013"
                                                 Select Case AutoCADVersion
-                                                    Case 15 To 20, 33 To 38
+                                                    Case LT2016 To LT2021, AD2016 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "N" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1407,7 +1407,7 @@ Public Class PrintScript
                                                 End Select
                                             Case "2016"
                                                 Select Case AutoCADVersion
-                                                    Case 18 To 20, 36 To 38
+                                                    Case LT2019 To LT2021, AD2019 To AD2021
                                                         '図面名を入力し、保存してからCloseを実行
                                                         CADText = "N" & vbNewLine & paperflg(26) & "SAVEAS" & vbNewLine & paperflg(28) & Reses & vbNewLine & paperflg(33) & vbNewLine & paperflg(29) & "Y" & vbNewLine & paperflg(27) & "CLOSE" & vbNewLine
                                                     Case Else
@@ -1433,7 +1433,7 @@ Public Class PrintScript
                         ' For AutoCADVersion 5 or 23 with ServicePack False, an empty line follows
                         ' each drawing.
                         Select Case AutoCADVersion
-                            Case 5, 23
+                            Case LT2006, AD2006
                                 If SP = False Then
                                     cyc.Append(vbNewLine)
                                 End If
@@ -1469,7 +1469,7 @@ Public Class PrintScript
         ' Plot stamping needs PrintStampGo 1 or 2 and AutoCADVersion 2 or above. The stamp
         ' settings go in front of the first drawing, and PlotStamp True makes StartUPText switch
         ' stamping off before the final close.
-        If (PrintStampGo = 1 Or PrintStampGo = 2) And AutoCADVersion >= 2 Then
+        If (PrintStampGo = 1 Or PrintStampGo = 2) And AutoCADVersion >= LT2002 Then
             cyc.Insert(0, PlotStampAction(True))
             reg = StartUPText(cyc.ToString, CADQuit, 0, AutoCADVersion, True)
         Else
@@ -1641,68 +1641,68 @@ Public Class PrintScript
                             Case DWG2000, DWG2000L
                                 '何もしない
                             Case DWG2004, DWG2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                             Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
                             Case DXF2000, DXF2000L
                                 '何もしない
                             Case DXF2004, DXF2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                             Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
@@ -1849,7 +1849,7 @@ Public Class PrintScript
                         ' For AutoCADVersion 5 or 23 with ServicePack False, an empty line follows
                         ' each drawing.
                         Select Case AutoCADVersion    '文末に空白ラインが必要なバージョンなら
-                            Case 5, 23
+                            Case LT2006, AD2006
                                 If SP = False Then
                                     Additinal = Additinal & vbNewLine
                                 End If
@@ -1945,68 +1945,68 @@ Public Class PrintScript
                             Case DWG2000, DWG2000L
                                 '何もしない
                             Case DWG2004, DWG2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                             Case DWG2007, DWG2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2010, DWG2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2013, DWG2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2016, DWG2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DWG2019, DWG2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
                             Case DXF2000, DXF2000L
                                 '何もしない
                             Case DXF2004, DXF2004L
-                                If AutoCADVersion <= 2 Then         'ObjectARXは2000から
+                                If AutoCADVersion <= LT2002 Then         'ObjectARXは2000から
                                     If FileSave = False Then
                                         Return "Error 1"
                                     End If
                                 End If
                             Case DXF2007, DXF2007L
                                 '2001～2004(2003~2004はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 5 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 23)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2006 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2010, DXF2010L
                                 '2005～2008(26~2008はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 8 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 26)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2009 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2013, DXF2013L
                                 '2009～2012(29~2012はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 11 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 29)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2012 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2016, DXF2016L
                                 '2013～2015(32~2015はハジキ)はFishのままならScript不可
-                                If (AutoCADVersion <= 14 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 32)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2015 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
                             Case DXF2019, DXF2019L
                                 '2016～（35~2019以降はハジキ)はFishのままならScript不可 以降いつハジキが必要になるかこの時点ではわからない。その時は35を書き換える
-                                If (AutoCADVersion <= 17 OrElse (AutoCADVersion >= 21 And AutoCADVersion <= 35)) And FileSave = False Then
+                                If (AutoCADVersion <= LT2018 OrElse (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018)) And FileSave = False Then
                                     Return "Error 1"
                                 End If
 
