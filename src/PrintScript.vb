@@ -419,7 +419,7 @@ Public Class PrintScript
                         ' the destination folder.
                         PathSplit = Split(CADText, "\")
                         ' The path is quoted so spaces inside it stay part of one answer.
-                        Additinal = Additinal & "OPEN" & vbNewLine & """" & CADText & SepFExt & """" & vbNewLine
+                        Additinal = Additinal & STR_OPEN & vbNewLine & """" & CADText & SepFExt & """" & vbNewLine
                         '読み取り専用で保存されたファイルの対応用追加
                         Dim ofn As New System.IO.FileInfo(CADText & SepFExt)
                         Dim ReadOnlychk As Boolean = False
@@ -734,12 +734,12 @@ Public Class PrintScript
                                 ' zoom choices add one.
                                 treww.Append(STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
                             Case "図面全体"
-                                treww.Append("ZOOM" & vbNewLine & "A" & vbNewLine & "DELAY" & vbNewLine & slide & vbNewLine & "CLOSE" & vbNewLine)
+                                treww.Append("ZOOM" & vbNewLine & "A" & vbNewLine & STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
                                 '上記コマンドでファイル保存を聞いてこないための対応
                                 treww.Append("Y" & vbNewLine)
 
                             Case STR_OBJECT
-                                treww.Append("ZOOM" & vbNewLine & "E" & vbNewLine & "DELAY" & vbNewLine & slide & vbNewLine & "CLOSE" & vbNewLine)
+                                treww.Append("ZOOM" & vbNewLine & "E" & vbNewLine & STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
                                 '上記コマンドでファイル保存を聞いてこないための対応
                                 treww.Append("Y" & vbNewLine)
 
@@ -1008,7 +1008,7 @@ Public Class PrintScript
                         ' keeping CLOSE from asking to save.
                         cyc.Append(paperflg(17)) '＜CLOSE＞コマンドで「保存しますか？」と聞いてこないための対策
                         cyc.Append(paperflg(24) & "ZOOM" & vbNewLine & paperflg(25) & "E" & vbNewLine) 'オブジェクト範囲でズーム
-                        cyc.Append(paperflg(18) & "UNDO" & vbNewLine & paperflg(19) & "1" & vbNewLine & paperflg(20) & "PLOT" & vbNewLine & paperflg(1))  'ズームを取り消して印刷開始
+                        cyc.Append(paperflg(18) & "UNDO" & vbNewLine & paperflg(19) & "1" & vbNewLine & paperflg(20) & STR_PLOT & vbNewLine & paperflg(1))  'ズームを取り消して印刷開始
                         If ScrCode = 1 Then
                             cyc.Append("N" & vbNewLine)
                         Else
@@ -1720,7 +1720,7 @@ Public Class PrintScript
                         paper = Split(CADText, "\")
 
                         '[OPEN]を記録
-                        Additinal = Additinal & "OPEN" & vbNewLine & """" & CADText & SepFExt & """" & vbNewLine
+                        Additinal = Additinal & STR_OPEN & vbNewLine & """" & CADText & SepFExt & """" & vbNewLine
 
                         Dim ofn As New System.IO.FileInfo(CADText & SepFExt)
                         Dim ReadOnlychk As Boolean = False
@@ -2023,7 +2023,7 @@ Public Class PrintScript
                         End If
                         spl = Split(CADText, "\")
                         '[OPEN]を記録
-                        Additinal = Additinal & "OPEN" & vbNewLine & """" & CADText & SepFExt & """" & vbNewLine
+                        Additinal = Additinal & STR_OPEN & vbNewLine & """" & CADText & SepFExt & """" & vbNewLine
                         '読み取り専用で保存されたファイルの対応用追加
                         Dim ofn As New System.IO.FileInfo(CADText & SepFExt)
                         ReadOnlychk = False
