@@ -156,7 +156,7 @@ Public Class PrintScript
         Dim sAdditionText As String = ""
         Dim sLeftText As String
         Dim sFName As String = ""
-        Dim Night As String = ""
+        Dim sNotice As String = ""
         Dim sVersion As String = ""
         Dim PrintSS As String
 
@@ -187,23 +187,23 @@ Public Class PrintScript
 
             Select Case What_Scr
                 Case 2
-                    Night = "保存先フォルダがなかったり、同名のファイルがあると停止します"
-                    ' Len(Night) is taken before the assignment, so it measures the message alone.
+                    sNotice = "保存先フォルダがなかったり、同名のファイルがあると停止します"
+                    ' Len(sNotice) is taken before the assignment, so it measures the message alone.
                     ' The message's 30 characters give 30 × 200 = 6000 milliseconds of DELAY, and
                     ' editing the message changes the wait.
-                    Night = Night & STR_MIDDLE2_PRESENTATION & STR_ZOOM_OBJECT & STR_DELAY & CStr(Val(Len(Night)) * 200) & vbNewLine
+                    sNotice = sNotice & STR_MIDDLE2_PRESENTATION & STR_ZOOM_OBJECT & STR_DELAY & CStr(Val(Len(sNotice)) * 200) & vbNewLine
                     ' The order is fixed. STR_FIRST_PRESENTATION ends inside a TEXT command
                     ' (centre at 160,230, height 24, rotation 0), so the message placed right
                     ' after it becomes that text's content. STR_FILEDIA_1 then closes this scratch
                     ' drawing before the body starts.
-                    Night = STR_FILEDIA_0 & STR_FIRST_PRESENTATION & Night & STR_FILEDIA_1
+                    sNotice = STR_FILEDIA_0 & STR_FIRST_PRESENTATION & sNotice & STR_FILEDIA_1
                     ' For AutoCADVersion 5 or 13 with ServicePack False, an extra empty line
                     ' follows the notice's CLOSE.
                     Select Case AutoCADVersion
                         Case 5, 13
-                            If SP = False Then Night &= vbNewLine
+                            If SP = False Then sNotice &= vbNewLine
                     End Select
-                    sAdditionText = Night & sAdditionText
+                    sAdditionText = sNotice & sAdditionText
             End Select
 
         End If
