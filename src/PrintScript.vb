@@ -594,7 +594,7 @@ Public Class PrintScript
         Dim RadOnlyFiles() As String = Nothing
         Dim RadOnlyFilesCunt As Integer = 0
 
-        Dim treww As New Text.StringBuilder
+        Dim sbScript As New Text.StringBuilder
         For Each Sepone In SCRSetting
             sCut = Split(Sepone, STR_CMD_SEPARATOR)
 
@@ -687,7 +687,7 @@ Public Class PrintScript
                         End If
 
                         '[OPEN]を一時変数に記録
-                        treww.Append(STR_OPEN & Space(1) & """" & CADText & SepFExt & """" & vbNewLine)
+                        sbScript.Append(STR_OPEN & Space(1) & """" & CADText & SepFExt & """" & vbNewLine)
                         Dim ofn As New System.IO.FileInfo(CADText & SepFExt)
                         Dim ReadOnlychk As Boolean = False
                         If ScriptFileSaveflg = False Then
@@ -719,7 +719,7 @@ Public Class PrintScript
                             End If
                         End If
                         If ReadOnlychk = True OrElse (ofn.Attributes And System.IO.FileAttributes.ReadOnly) = System.IO.FileAttributes.ReadOnly Then
-                            treww.Append("Y" & vbNewLine)  '大文字でないとダメ
+                            sbScript.Append("Y" & vbNewLine)  '大文字でないとダメ
                         End If
 
                     Case 2  '時間
@@ -732,16 +732,16 @@ Public Class PrintScript
                             Case "保存された状態"
                                 ' The saved view is not changed here, so no Y follows CLOSE; both
                                 ' zoom choices add one.
-                                treww.Append(STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
+                                sbScript.Append(STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
                             Case "図面全体"
-                                treww.Append("ZOOM" & vbNewLine & "A" & vbNewLine & STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
+                                sbScript.Append("ZOOM" & vbNewLine & "A" & vbNewLine & STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
                                 '上記コマンドでファイル保存を聞いてこないための対応
-                                treww.Append("Y" & vbNewLine)
+                                sbScript.Append("Y" & vbNewLine)
 
                             Case STR_OBJECT
-                                treww.Append("ZOOM" & vbNewLine & "E" & vbNewLine & STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
+                                sbScript.Append("ZOOM" & vbNewLine & "E" & vbNewLine & STR_DELAY & slide & vbNewLine & "CLOSE" & vbNewLine)
                                 '上記コマンドでファイル保存を聞いてこないための対応
-                                treww.Append("Y" & vbNewLine)
+                                sbScript.Append("Y" & vbNewLine)
 
                         End Select
 
@@ -750,7 +750,7 @@ Public Class PrintScript
                         Select Case AutoCADVersion     '文末に空白ラインが必要なバージョンなら
                             Case LT2006, AD2006
                                 If SP = False Then
-                                    treww.Append(vbNewLine)
+                                    sbScript.Append(vbNewLine)
                                 End If
                         End Select
                         Exit For
@@ -778,7 +778,7 @@ Public Class PrintScript
         End If
 
         ' What_Scr 1 leaves out the notice; StartUPText adds only the common head and tail.
-        Return StartUPText(treww.ToString, CADQuit, 1, AutoCADVersion)
+        Return StartUPText(sbScript.ToString, CADQuit, 1, AutoCADVersion)
 
     End Function
 
