@@ -1614,7 +1614,7 @@ Public Class PrintScript
         ' save format from the mode is written at field 4.
         Dim ScrCode As Integer
         Dim iCnt As Integer
-        Dim paper() As String = Nothing
+        Dim PathSplit() As String = Nothing
         Dim sCut() As String
         Dim CADText As String = ""
         Dim SepFExt As String = ""
@@ -1717,7 +1717,7 @@ Public Class PrintScript
                         If System.IO.File.Exists(CADText & SepFExt) = False And FileSave = False Then
                             Return "Error 2"
                         End If
-                        paper = Split(CADText, "\")
+                        PathSplit = Split(CADText, "\")
 
                         '[OPEN]を記録
                         Additinal = Additinal & STR_OPEN & vbNewLine & """" & CADText & SepFExt & """" & vbNewLine
@@ -1803,7 +1803,7 @@ Public Class PrintScript
                                 ' LAYOUT D blocks are written, each ending with an empty line.
                                 ' "X・3" gives three blocks, and a non-numeric count throws.
                                 spl = Split(CADText, "・")
-                                For smart As Integer = 1 To CInt(spl(1))
+                                For i As Integer = 1 To CInt(spl(1))
                                     Resb = Resb & "LAYOUT" & vbNewLine & "D" & vbNewLine & vbNewLine
                                 Next
                         End Select
@@ -1844,7 +1844,7 @@ Public Class PrintScript
 
                         ' The copy goes to the destination folder under the original name without
                         ' extension, then the drawing is closed.
-                        Additinal = Additinal & Resb & """" & FolderPath & "\" & paper(UBound(paper)) & """" & vbNewLine & "CLOSE" & vbNewLine
+                        Additinal = Additinal & Resb & """" & FolderPath & "\" & PathSplit(UBound(PathSplit)) & """" & vbNewLine & "CLOSE" & vbNewLine
 
                         ' For AutoCADVersion 5 or 23 with ServicePack False, an empty line follows
                         ' each drawing.
