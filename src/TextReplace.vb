@@ -89,7 +89,7 @@ Public Class TextReplace
             iDx = 0
 
             For Each sListWork In sListItem
-                sSucrWork = Split(sListWork, "^/';")
+                sSucrWork = Split(sListWork, STR_CMD_SEPARATOR)
                 iSepCounter = 0
 
                 For Each SW In sSucrWork
@@ -340,7 +340,7 @@ Public Class TextReplace
                         Else
                             iFD = UBound(sFiles) + 1 - sDWGFiles.Length - sDxfFilesData.Length
                         End If
-                        sChar = Split(sListItem(iFD), "^/';")
+                        sChar = Split(sListItem(iFD), STR_CMD_SEPARATOR)
                         sCause = "'" & sChar(1) & ".dwg' も原因の１つです。" & vbNewLine & vbNewLine
                     Catch ex As Exception
                         sCause = ""
@@ -1133,7 +1133,7 @@ Public Class TextReplace
             iD = 0
             iR = 0
             For Each sListWork In sListItem
-                sSucrWork = Split(sListWork, "^/';")
+                sSucrWork = Split(sListWork, STR_CMD_SEPARATOR)
                 i = 0
                 For Each SW In sSucrWork
                     Select Case i
