@@ -388,7 +388,7 @@ Public Class TextReplace
                 newProcess.Kill()   '予期せぬエラーでaclt.exeが残らないように
             End If
             Pro = False
-            MessageBox.Show(ex.Message & vbNewLine & vbNewLine & "エラーの発生場所は" & vbNewLine & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            MessageBox.Show(ex.Message & STR_ERR_MESSAGE & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return -1
         Finally
             If bAclt = True AndAlso Not newProcess.HasExited Then
@@ -571,7 +571,7 @@ Public Class TextReplace
             '例外が発生した場合のeにメッセージが入る
             fForm.Close()
             fForm.Dispose()
-            MessageBox.Show(ex.Message & vbNewLine & vbNewLine & "エラーの発生場所は" & vbNewLine & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            MessageBox.Show(ex.Message & STR_ERR_MESSAGE & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return False
         Finally
             GC.Collect()
@@ -1036,7 +1036,7 @@ Public Class TextReplace
             fForm.Close()
             fForm.Dispose()
             MessageBox.Show( _
-                ex.Message & vbNewLine & vbNewLine & "エラーの発生場所は" & vbNewLine & ex.StackTrace, _
+                ex.Message & STR_ERR_MESSAGE & ex.StackTrace, _
                 Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return False
         Finally
@@ -1079,7 +1079,7 @@ Public Class TextReplace
             Return False
         Catch ex As Exception
             MessageBox.Show( _
-                ex.Message & vbNewLine & vbNewLine & "エラーの発生場所は" & vbNewLine & ex.StackTrace, _
+                ex.Message & STR_ERR_MESSAGE & ex.StackTrace, _
                 Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return False
         End Try
@@ -1579,7 +1579,7 @@ Public Class TextReplace
             Return 0
         Catch ex As Exception
             MessageBox.Show( _
-                ex.Message & vbNewLine & vbNewLine & "エラーの発生場所は" & vbNewLine & ex.StackTrace, _
+                ex.Message & STR_ERR_MESSAGE & ex.StackTrace, _
                 Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return -1
         Finally
