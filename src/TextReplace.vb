@@ -104,68 +104,68 @@ Public Class TextReplace
                             iStpWork = CInt(SW)
                             '選択されたバージョンで変換が可能ない場合
                             Select Case iStpWork
-                                Case 0, 1
-                                Case 2, 3   'AC13 (R14)
+                                Case DWG2000, DWG2000L
+                                Case DWG2004, DWG2004L   'AC13 (R14)
                                     If AutoCADVersion <= 2 Then
                                         Return 1
                                     End If
-                                Case 4, 5   'AC14 (2000/i)
+                                Case DWG2007, DWG2007L   'AC14 (2000/i)
                                     If AutoCADVersion <= 5 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 23) Then
                                         Return 1
                                     End If
-                                Case 6, 7   'AC1015 (2000/i/2)
+                                Case DWG2010, DWG2010L   'AC1015 (2000/i/2)
                                     If AutoCADVersion <= 8 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 26) Then
                                         Return 1
                                     End If
-                                Case 8, 9   'AC1018 (2004/5/6)
+                                Case DWG2013, DWG2013L   'AC1018 (2004/5/6)
                                     If AutoCADVersion <= 11 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 29) Then
                                         Return 1
                                     End If
-                                Case 10, 11 'AC1021 (2007/8/9)
+                                Case DWG2016, DWG2016L 'AC1021 (2007/8/9)
                                     If AutoCADVersion <= 14 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 32) Then
                                         Return 1
                                     End If
-                                Case 12, 13 'AC1024 (2010/11/12)
+                                Case DWG2019, DWG2019L 'AC1024 (2010/11/12)
                                     If AutoCADVersion <= 17 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 35) Then
                                         Return 1
                                     End If
-                                Case 20, 21
-                                Case 22, 23
+                                Case DXF2000, DXF2000L
+                                Case DXF2004, DXF2004L
                                     If AutoCADVersion <= 2 Then
                                         Return 1
                                     End If
-                                Case 24, 25
+                                Case DXF2007, DXF2007L
                                     If AutoCADVersion <= 5 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 23) Then
                                         Return 1
                                     End If
-                                Case 26, 27
+                                Case DXF2010, DXF2010L
                                     If AutoCADVersion <= 8 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 26) Then
                                         Return 1
                                     End If
-                                Case 28, 29
+                                Case DXF2013, DXF2013L
                                     If AutoCADVersion <= 11 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 29) Then
                                         Return 1
                                     End If
-                                Case 30, 31
+                                Case DXF2016, DXF2016L
                                     If AutoCADVersion <= 14 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 32) Then
                                         Return 1
                                     End If
-                                Case 32, 33
+                                Case DXF2019, DXF2019L
                                     If AutoCADVersion <= 17 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 35) Then
                                         Return 1
                                     End If
                             End Select
-                            If iStpWork < 20 Then   'DWGファイル
+                            If iStpWork < DXF2000 Then   'DWGファイル
                                 sFileExtension = ".dwg"
                             Else                                    'DXFファイル
                                 sFileExtension = ".dxf"
@@ -1141,68 +1141,68 @@ Public Class TextReplace
                             iStpWork = CInt(SW)
                             '選択されたバージョンで変換が可能ない場合
                             Select Case iStpWork
-                                Case 0, 1
-                                Case 2, 3   'AC13 (R14)
+                                Case DWG2000, DWG2000L
+                                Case DWG2004, DWG2004L   'AC13 (R14)
                                     If AutoCADVersion <= 2 Then
                                         Return 1
                                     End If
-                                Case 4, 5   'AC14 (2000/i)
+                                Case DWG2007, DWG2007L   'AC14 (2000/i)
                                     If AutoCADVersion <= 5 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 23) Then
                                         Return 1
                                     End If
-                                Case 6, 7   'AC1015 (2000/i/2)
+                                Case DWG2010, DWG2010L   'AC1015 (2000/i/2)
                                     If AutoCADVersion <= 8 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 26) Then
                                         Return 1
                                     End If
-                                Case 8, 9   'AC1018 (2004/5/6)
+                                Case DWG2013, DWG2013L   'AC1018 (2004/5/6)
                                     If AutoCADVersion <= 11 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 29) Then
                                         Return 1
                                     End If
-                                Case 10, 11 'AC1021 (2007/8/9)
+                                Case DWG2016, DWG2016L 'AC1021 (2007/8/9)
                                     If AutoCADVersion <= 14 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 32) Then
                                         Return 1
                                     End If
-                                Case 12, 13 'AC1024 (2010/11/12)
+                                Case DWG2019, DWG2019L 'AC1024 (2010/11/12)
                                     If AutoCADVersion <= 17 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 35) Then
                                         Return 1
                                     End If
-                                Case 20, 21
-                                Case 22, 23
+                                Case DXF2000, DXF2000L
+                                Case DXF2004, DXF2004L
                                     If AutoCADVersion <= 2 Then
                                         Return 1
                                     End If
-                                Case 24, 25
+                                Case DXF2007, DXF2007L
                                     If AutoCADVersion <= 5 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 23) Then
                                         Return 1
                                     End If
-                                Case 26, 27
+                                Case DXF2010, DXF2010L
                                     If AutoCADVersion <= 8 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 26) Then
                                         Return 1
                                     End If
-                                Case 28, 29
+                                Case DXF2013, DXF2013L
                                     If AutoCADVersion <= 11 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 29) Then
                                         Return 1
                                     End If
-                                Case 30, 31
+                                Case DXF2016, DXF2016L
                                     If AutoCADVersion <= 14 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 32) Then
                                         Return 1
                                     End If
-                                Case 32, 33
+                                Case DXF2019, DXF2019L
                                     If AutoCADVersion <= 17 OrElse _
                                       (AutoCADVersion >= 21 And AutoCADVersion <= 35) Then
                                         Return 1
                                     End If
                             End Select
-                            If iStpWork < 20 Then   'DWGファイル
+                            If iStpWork < DXF2000 Then   'DWGファイル
                                 sAcadVers = ".dwg"
                             Else                                    'DXFファイル
                                 sAcadVers = ".dxf"
@@ -1461,19 +1461,19 @@ Public Class TextReplace
 
                 For Each SW In sDWGFiles
                     Select Case iLayoutListSTP(i)
-                        Case 0, 1
+                        Case DWG2000, DWG2000L
                             sAcltWork = "2000"
-                        Case 2, 3
+                        Case DWG2004, DWG2004L
                             sAcltWork = "2004"
-                        Case 4, 5
+                        Case DWG2007, DWG2007L
                             sAcltWork = "2007"
-                        Case 6, 7
+                        Case DWG2010, DWG2010L
                             sAcltWork = "2010"
-                        Case 8, 9
+                        Case DWG2013, DWG2013L
                             sAcltWork = "2013"
-                        Case 10, 11
+                        Case DWG2016, DWG2016L
                             sAcltWork = "2016"
-                        Case 12, 13
+                        Case DWG2019, DWG2019L
                             sAcltWork = "2019"
                     End Select
                     ' The wait loop below expects each DWG beside its DXF, with the same base
