@@ -106,62 +106,62 @@ Public Class TextReplace
                             Select Case iStpWork
                                 Case DWG2000, DWG2000L
                                 Case DWG2004, DWG2004L   'AC13 (R14)
-                                    If AutoCADVersion <= 2 Then
+                                    If AutoCADVersion <= LT2002 Then
                                         Return 1
                                     End If
                                 Case DWG2007, DWG2007L   'AC14 (2000/i)
-                                    If AutoCADVersion <= 5 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 23) Then
+                                    If AutoCADVersion <= LT2006 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006) Then
                                         Return 1
                                     End If
                                 Case DWG2010, DWG2010L   'AC1015 (2000/i/2)
-                                    If AutoCADVersion <= 8 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 26) Then
+                                    If AutoCADVersion <= LT2009 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009) Then
                                         Return 1
                                     End If
                                 Case DWG2013, DWG2013L   'AC1018 (2004/5/6)
-                                    If AutoCADVersion <= 11 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 29) Then
+                                    If AutoCADVersion <= LT2012 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012) Then
                                         Return 1
                                     End If
                                 Case DWG2016, DWG2016L 'AC1021 (2007/8/9)
-                                    If AutoCADVersion <= 14 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 32) Then
+                                    If AutoCADVersion <= LT2015 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015) Then
                                         Return 1
                                     End If
                                 Case DWG2019, DWG2019L 'AC1024 (2010/11/12)
-                                    If AutoCADVersion <= 17 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 35) Then
+                                    If AutoCADVersion <= LT2018 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018) Then
                                         Return 1
                                     End If
                                 Case DXF2000, DXF2000L
                                 Case DXF2004, DXF2004L
-                                    If AutoCADVersion <= 2 Then
+                                    If AutoCADVersion <= LT2002 Then
                                         Return 1
                                     End If
                                 Case DXF2007, DXF2007L
-                                    If AutoCADVersion <= 5 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 23) Then
+                                    If AutoCADVersion <= LT2006 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006) Then
                                         Return 1
                                     End If
                                 Case DXF2010, DXF2010L
-                                    If AutoCADVersion <= 8 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 26) Then
+                                    If AutoCADVersion <= LT2009 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009) Then
                                         Return 1
                                     End If
                                 Case DXF2013, DXF2013L
-                                    If AutoCADVersion <= 11 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 29) Then
+                                    If AutoCADVersion <= LT2012 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012) Then
                                         Return 1
                                     End If
                                 Case DXF2016, DXF2016L
-                                    If AutoCADVersion <= 14 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 32) Then
+                                    If AutoCADVersion <= LT2015 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015) Then
                                         Return 1
                                     End If
                                 Case DXF2019, DXF2019L
-                                    If AutoCADVersion <= 17 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 35) Then
+                                    If AutoCADVersion <= LT2018 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018) Then
                                         Return 1
                                     End If
                             End Select
@@ -208,7 +208,7 @@ Public Class TextReplace
                                     "CLOSE" & vbNewLine
 
                                 'AC14 (2000/i)
-                                If (AutoCADVersion = 5 Or AutoCADVersion = 23) And SP = False Then
+                                If (AutoCADVersion = LT2006 Or AutoCADVersion = AD2006) And SP = False Then
                                     ' Versions 5 and 23 without ServicePack get one more empty
                                     ' answer after CLOSE. All three script builders keep this
                                     ' rule.
@@ -1143,62 +1143,62 @@ Public Class TextReplace
                             Select Case iStpWork
                                 Case DWG2000, DWG2000L
                                 Case DWG2004, DWG2004L   'AC13 (R14)
-                                    If AutoCADVersion <= 2 Then
+                                    If AutoCADVersion <= LT2002 Then
                                         Return 1
                                     End If
                                 Case DWG2007, DWG2007L   'AC14 (2000/i)
-                                    If AutoCADVersion <= 5 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 23) Then
+                                    If AutoCADVersion <= LT2006 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006) Then
                                         Return 1
                                     End If
                                 Case DWG2010, DWG2010L   'AC1015 (2000/i/2)
-                                    If AutoCADVersion <= 8 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 26) Then
+                                    If AutoCADVersion <= LT2009 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009) Then
                                         Return 1
                                     End If
                                 Case DWG2013, DWG2013L   'AC1018 (2004/5/6)
-                                    If AutoCADVersion <= 11 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 29) Then
+                                    If AutoCADVersion <= LT2012 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012) Then
                                         Return 1
                                     End If
                                 Case DWG2016, DWG2016L 'AC1021 (2007/8/9)
-                                    If AutoCADVersion <= 14 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 32) Then
+                                    If AutoCADVersion <= LT2015 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015) Then
                                         Return 1
                                     End If
                                 Case DWG2019, DWG2019L 'AC1024 (2010/11/12)
-                                    If AutoCADVersion <= 17 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 35) Then
+                                    If AutoCADVersion <= LT2018 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018) Then
                                         Return 1
                                     End If
                                 Case DXF2000, DXF2000L
                                 Case DXF2004, DXF2004L
-                                    If AutoCADVersion <= 2 Then
+                                    If AutoCADVersion <= LT2002 Then
                                         Return 1
                                     End If
                                 Case DXF2007, DXF2007L
-                                    If AutoCADVersion <= 5 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 23) Then
+                                    If AutoCADVersion <= LT2006 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2006) Then
                                         Return 1
                                     End If
                                 Case DXF2010, DXF2010L
-                                    If AutoCADVersion <= 8 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 26) Then
+                                    If AutoCADVersion <= LT2009 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2009) Then
                                         Return 1
                                     End If
                                 Case DXF2013, DXF2013L
-                                    If AutoCADVersion <= 11 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 29) Then
+                                    If AutoCADVersion <= LT2012 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2012) Then
                                         Return 1
                                     End If
                                 Case DXF2016, DXF2016L
-                                    If AutoCADVersion <= 14 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 32) Then
+                                    If AutoCADVersion <= LT2015 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2015) Then
                                         Return 1
                                     End If
                                 Case DXF2019, DXF2019L
-                                    If AutoCADVersion <= 17 OrElse _
-                                      (AutoCADVersion >= 21 And AutoCADVersion <= 35) Then
+                                    If AutoCADVersion <= LT2018 OrElse _
+                                      (AutoCADVersion >= AD2004 And AutoCADVersion <= AD2018) Then
                                         Return 1
                                     End If
                             End Select
@@ -1277,7 +1277,7 @@ Public Class TextReplace
                                 ' version given after V in the SAVEAS answers. sTextPath is reused
                                 ' later for the script path.
                                 Select Case AutoCADVersion
-                                    Case 3 To 20, 21 To 38
+                                    Case LT2004 To LT2021, AD2004 To AD2021
                                         sTextPath = "2004"
                                     Case Else
                                         sTextPath = "2000"
@@ -1290,7 +1290,7 @@ Public Class TextReplace
                                     sTextPath & vbNewLine & vbNewLine & _
                                     vbNewLine & "CLOSE" & vbNewLine
                                 'AC14 (2000/i)
-                                If (AutoCADVersion = 5 Or AutoCADVersion = 23) And SP = False Then
+                                If (AutoCADVersion = LT2006 Or AutoCADVersion = AD2006) And SP = False Then
                                     sSCFileData = sSCFileData & vbNewLine
                                 End If
 
@@ -1483,7 +1483,7 @@ Public Class TextReplace
                         vbNewLine & "CLOSE" & vbNewLine
 
                     'AC14 (2000/i)
-                    If (AutoCADVersion = 5 Or AutoCADVersion = 23) And SP = False Then
+                    If (AutoCADVersion = LT2006 Or AutoCADVersion = AD2006) And SP = False Then
                         sSCFileData = sSCFileData & vbNewLine
                     End If
                     i += 1
