@@ -597,8 +597,7 @@ Public Class TextReplace
         If Mid(dxf_data, iFind + Search_word.Length + 5, 1) = Search_number Then
             Return iFind
         Else
-            Dim iNext As Integer = Acdbplot(dxf_data, Search_word, Search_number, iFind + 1)
-            Return iNext
+            Return Acdbplot(dxf_data, Search_word, Search_number, iFind + 1)
         End If
     End Function
 #End Region
