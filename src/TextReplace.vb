@@ -68,7 +68,7 @@ Public Class TextReplace
         ' field 2 the integer kept in iLayoutListSTP. Later fields are ignored because of the Exit
         ' For.
         Dim sScrFileLeadData As String = "", sFileExtension As String = "", sTempFileName As String = ""
-        Dim sScrFilename As String = "", sCopyOriginFolder As String = "", sPathName As String = ""
+        Dim sScrFilename As String = "", sCommandLine As String = "", sPathName As String = ""
         Dim sListWork As String = "", iOFLeadNum As Integer = Nothing, dAStep As Double = Nothing, iACADFinishCheck As Integer = Nothing
         Dim sSucrWork() As String = Nothing
         Dim sDFD() As String = Nothing
@@ -287,8 +287,8 @@ Public Class TextReplace
                 FileClose(iOFLeadNum)
 
                 '以下。AutoCADを起動して"sScrFilename"をスクリプトとしてインポート
-                sCopyOriginFolder = " /b " & """" & sScrFilename & """"
-                GoACLT(ACLT_Pass, sCopyOriginFolder)
+                sCommandLine = " /b " & """" & sScrFilename & """"
+                GoACLT(ACLT_Pass, sCommandLine)
                 fForm.Label1.Text = "AutoCADを起動中です。"
                 fForm.lblPercent.Text = "1%"
                 iACADFinishCheck = 0
@@ -1106,7 +1106,7 @@ Public Class TextReplace
         Dim sListWork As String
         Dim sSucrWork As String()
         Dim sSCFileData As String = "", sTempFileName As String = "", sScrFileName As String = ""
-        Dim sCopyOriginFolder As String = "", sPathName As String = ""
+        Dim sCommandLine As String = "", sPathName As String = ""
         Dim sAcltWork As String = "", iOFNum As Integer = Nothing, i As Integer = Nothing
         Dim iOFnum2 As Integer = Nothing
         Dim dAStep As Double = Nothing, iFinish As Integer = Nothing
@@ -1422,8 +1422,8 @@ Public Class TextReplace
                 FileClose(iOFNum)
 
                 'DWGファイル群をDXFに変換するスクリプト
-                sCopyOriginFolder = " /b " & """" & sTextPath & """"
-                GoACLT(ACLT_Pass, sCopyOriginFolder)
+                sCommandLine = " /b " & """" & sTextPath & """"
+                GoACLT(ACLT_Pass, sCommandLine)
                 fForm.Label1.Text = "AutoCADを起動中です。"
                 iFinish = 0
                 ' The first conversion fills 1 to 46 percent, TextChenge 45 to 60, saving back to
@@ -1527,9 +1527,9 @@ Public Class TextReplace
                 For Each SW In sDWGFiles
                     File.Delete(Path.ChangeExtension(SW, ".dwg"))
                 Next
-                ' sCopyOriginFolder still holds " /b" and the path of Print.scr, which now
+                ' sCommandLine still holds " /b" and the path of Print.scr, which now
                 ' contains the DXF-to-DWG script.
-                GoACLT(ACLT_Pass, sCopyOriginFolder)
+                GoACLT(ACLT_Pass, sCommandLine)
                 iFinish = 0
                 fForm.Label1.Text = "AutoCADを起動中です。"
 
