@@ -1105,7 +1105,7 @@ Public Class TextReplace
         Dim iStpWork As Integer
         Dim sListWork As String
         Dim sSucrWork As String()
-        Dim sSCFileData As String = "", sTempFileName As String = "", sScrFileName As String = ""
+        Dim sSCFileData As String = "", sTempFileName As String = "", sInsert As String = ""
         Dim sCommandLine As String = "", sPathName As String = ""
         Dim sAcltWork As String = "", iOFNum As Integer = Nothing, i As Integer = Nothing
         Dim iOFnum2 As Integer = Nothing
@@ -1394,10 +1394,10 @@ Public Class TextReplace
                     Case "1"    '無し
                         sSCFileData = "PROXYNOTICE" & vbNewLine & "0" & vbNewLine & sSCFileData
                     Case "2"    'あり
-                        sScrFileName = "PROXYNOTICE" & vbNewLine & "1" & vbNewLine
+                        sInsert = "PROXYNOTICE" & vbNewLine & "1" & vbNewLine
                         sSCFileData = "PROXYNOTICE" & vbNewLine & "0" & vbNewLine & sSCFileData
                         sSCFileData = _
-                          sSCFileData.Insert(InStrRev(sSCFileData, "QUIT") - 1, sScrFileName)
+                          sSCFileData.Insert(InStrRev(sSCFileData, "QUIT") - 1, sInsert)
                     Case Else   '現行
                 End Select
                 'BAK生成
@@ -1406,10 +1406,10 @@ Public Class TextReplace
                     Case "1"    '生成しない
                         sSCFileData = "ISAVEBAK" & vbNewLine & "0" & vbNewLine & sSCFileData
                     Case "2"    '生成する
-                        sScrFileName = "ISAVEBAK" & vbNewLine & "1" & vbNewLine
+                        sInsert = "ISAVEBAK" & vbNewLine & "1" & vbNewLine
                         sSCFileData = "ISAVEBAK" & vbNewLine & "0" & vbNewLine & sSCFileData
                         sSCFileData = _
-                          sSCFileData.Insert(InStrRev(sSCFileData, "QUIT") - 1, sScrFileName)
+                          sSCFileData.Insert(InStrRev(sSCFileData, "QUIT") - 1, sInsert)
                     Case Else   '現行
                 End Select
 
@@ -1496,10 +1496,10 @@ Public Class TextReplace
                     Case "1"    '無し
                         sSCFileData = "PROXYNOTICE" & vbNewLine & "0" & vbNewLine & sSCFileData
                     Case "2"    'あり
-                        sScrFileName = "PROXYNOTICE" & vbNewLine & "1" & vbNewLine
+                        sInsert = "PROXYNOTICE" & vbNewLine & "1" & vbNewLine
                         sSCFileData = "PROXYNOTICE" & vbNewLine & "0" & vbNewLine & sSCFileData
                         sSCFileData = _
-                          sSCFileData.Insert(InStrRev(sSCFileData, "QUIT") - 1, sScrFileName)
+                          sSCFileData.Insert(InStrRev(sSCFileData, "QUIT") - 1, sInsert)
                     Case Else   '現行
                 End Select
                 'BAK生成
@@ -1508,10 +1508,10 @@ Public Class TextReplace
                     Case "1"    '生成しない
                         sSCFileData = "ISAVEBAK" & vbNewLine & "0" & vbNewLine & sSCFileData
                     Case "2"    '生成する
-                        sScrFileName = "ISAVEBAK" & vbNewLine & "1" & vbNewLine
+                        sInsert = "ISAVEBAK" & vbNewLine & "1" & vbNewLine
                         sSCFileData = "ISAVEBAK" & vbNewLine & "0" & vbNewLine & sSCFileData
                         sSCFileData = _
-                          sSCFileData.Insert(InStrRev(sSCFileData, "QUIT") - 1, sScrFileName)
+                          sSCFileData.Insert(InStrRev(sSCFileData, "QUIT") - 1, sInsert)
                     Case Else   '現行
                 End Select
 
