@@ -1123,7 +1123,7 @@ Public Class TextReplace
         Dim bWord() As Boolean = Nothing
         Dim sChengeList() As String = Nothing
         Dim sTextPath As String = Nothing
-        Dim sAcadVers As String = ""
+        Dim sFileExtension As String = ""
         Dim sLockFiles() As String = Nothing
         Dim LFCounter As Integer = 0
         Try
@@ -1202,17 +1202,17 @@ Public Class TextReplace
                                     End If
                             End Select
                             If iStpWork < DXF2000 Then   'DWGファイル
-                                sAcadVers = ".dwg"
+                                sFileExtension = ".dwg"
                             Else                                    'DXFファイル
-                                sAcadVers = ".dxf"
+                                sFileExtension = ".dxf"
                             End If
                         Case 1
                             sTempFileName = _
-                              Mid(SW, SW.LastIndexOf("\") + 2) & sAcadVers
+                              Mid(SW, SW.LastIndexOf("\") + 2) & sFileExtension
                             sPathName = SW
 
                         Case 2
-                            If File.Exists(sPathName & sAcadVers) = False Then
+                            If File.Exists(sPathName & sFileExtension) = False Then
                                 fForm.Close()
                                 fForm.Dispose()
                                 MessageBox.Show("リストのファイルが存在しないか、場所が移動されている物が含まれています。" & _
@@ -1228,7 +1228,7 @@ Public Class TextReplace
                                 Directory.CreateDirectory(SW)
                             End If
                             'ファイルがOPEN可能かどうか
-                            Dim CheckFI As New FileInfo(sPathName & sAcadVers)
+                            Dim CheckFI As New FileInfo(sPathName & sFileExtension)
                             Dim FIR As Boolean = False
                             Dim FIS As System.IO.FileStream = Nothing
                             Try
@@ -1261,7 +1261,7 @@ Public Class TextReplace
                                 End If
                             End If
 
-                            File.Copy(sPathName & sAcadVers, SW & "\" & sTempFileName, True)
+                            File.Copy(sPathName & sFileExtension, SW & "\" & sTempFileName, True)
                             '置換するDXFファイルは置換の設定と同じ行の順に並べる
                             ReDim Preserve sChengeList(iD) : sChengeList(iD) = Path.ChangeExtension(SW & "\" & sTempFileName, ".dxf")
                             Dim FI As New FileInfo(SW & "\" & sTempFileName)
@@ -1271,7 +1271,7 @@ Public Class TextReplace
                                 FI.Attributes = FileAttributes.Normal
                             End If
 
-                            If sAcadVers = ".dwg" Then
+                            If sFileExtension = ".dwg" Then
                                 ' "2004" for versions 3 to 38, otherwise "2000"; this is the
                                 ' version given after V in the SAVEAS answers. sTextPath is reused
                                 ' later for the script path.
