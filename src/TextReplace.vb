@@ -428,7 +428,7 @@ Public Class TextReplace
         Dim sDxfData As String = Nothing
         Dim dChar As Double = Nothing
         Dim sNameList As String = Nothing
-        Dim sTBStyle As String = Nothing
+        Dim sDxfVersion As String = Nothing
         Dim sTemp As String = Nothing
         Dim sCRLF() As String = Nothing
         Dim sHeader() As String = Nothing
@@ -480,7 +480,7 @@ Public Class TextReplace
 
                 sTemp = sDxfData.Substring(0, 100)
                 sHeader = Split(sTemp, vbNewLine)
-                sTBStyle = sHeader(7).Trim()
+                sDxfVersion = sHeader(7).Trim()
                 '掃除
                 sTemp = Nothing
                 sHeader = Nothing
@@ -620,7 +620,7 @@ Public Class TextReplace
         Dim iA As Integer = Nothing, lB As Integer = Nothing 'AcDbPlotsettings,AcDbLayoutの位置を記録する
         Dim dChar As Double = Nothing, iReCount As Integer = Nothing, i As Integer = Nothing
         Dim iDataIndex As Integer = Nothing
-        Dim sDxfData As String = Nothing, sTBStyle As String = Nothing    'DXFのバージョン
+        Dim sDxfData As String = Nothing, sDxfVersion As String = Nothing    'DXFのバージョン
         Dim sLO() As String = Nothing                       'AcDbPlotSettingsの内容
         Dim sLY() As String = Nothing                       'ヘッダー・AcDbLayoutの内容
         Dim sTemp As String = Nothing                       'DXFデータを逐一処理していくためのテンポラリー
@@ -665,7 +665,7 @@ Public Class TextReplace
                 End Try
                 sTemp = sDxfData.Substring(0, 100)
                 sLY = Split(sTemp, vbNewLine)
-                sTBStyle = sLY(7).Trim()
+                sDxfVersion = sLY(7).Trim()
                 '掃除
                 sTemp = ""
                 ReDim sLY(0)
@@ -906,7 +906,7 @@ Public Class TextReplace
                 sLayoutList = sLayoutList & stopFlg
                 '隠線処理・印刷スタイル
                 If bModelCheck = True Then
-                    Select Case sTBStyle
+                    Select Case sDxfVersion
                         Case "AC1015"
                             If sLO(37).Trim = "70" And _
                                BinaryCHG(sLO(38).Trim, 4) = True Then
