@@ -74,7 +74,7 @@ Public Class TextReplace
         Dim sDFD() As String = Nothing
         Dim sDxfFilesData() As String = Nothing, sFiles() As String = Nothing, sDWGFiles() As String = Nothing
         Dim iLayoutListSTP() As Integer = Nothing
-        Dim iD As Integer = Nothing, iR As Integer = Nothing, iDx As Integer = Nothing, iStpWork As Integer = Nothing
+        Dim iD As Integer = Nothing, iR As Integer = Nothing, iStpWork As Integer = Nothing
         Dim sChar() As String = Nothing
         Dim sInsert As String = Nothing
         Dim sCause As String = Nothing
@@ -86,7 +86,6 @@ Public Class TextReplace
             fForm.ProgressBar1.Value = 1
             iD = 0
             iR = 0
-            iDx = 0
 
             For Each sListWork In sListItem
                 sSucrWork = Split(sListWork, STR_CMD_SEPARATOR)
@@ -1058,7 +1057,6 @@ Public Class TextReplace
               IsNumeric(BinaryData) = True Then
                 Dim iCountNum As Integer = Nothing, iKeta As Integer = Nothing
                 Dim lonData As Long = CLng(BinaryData)
-                Dim lonSearch As Long = CLng(SearchBit)
 
                 iKeta = 16384   '2の数乗
                 For iCountNum = 14 To 0 Step -1
