@@ -123,8 +123,8 @@ Partial Public Class Form1
             Case 21 To 35 : iYears = (iVer - 18) \ 3
             Case Else : iYears = 6
         End Select
-        Dim sData As String = DefReg("cmbData", "AutoCAD 2000")
-        sItem(18) = "AutoCAD 2000"
+        Dim sData As String = DefReg("cmbData", STR_CAD2000)
+        sItem(18) = STR_CAD2000
         For i = 0 To iYears
             If sData = "AutoCAD " & sYear(i) Or sData = "DXF " & sYear(i) Then sItem(18) = sData
         Next
