@@ -31,15 +31,11 @@ Partial Public Class OptionForm
         ' Groups 1 to 4 leave the value to the drawing file when "<--->" is chosen. Their hints
         ' warn that a printer, style or paper missing on the machine running the script stops the
         ' script.
-        h.SetHelpString(Me.GroupBox1, "利用可能なシステム プリンタと(*.pc3) ファイル名が表示されます。" + ControlChars.CrLf + _
-            "<--->にした場合、図面ファイルの設定になります。スクリプトファイルを実行するパソコンの環境にない場合スクリプトファイルは止まってしまいます。")
-        h.SetHelpString(Me.GroupBox2, "現在使用可能な印刷スタイル テーブルをリストします。" + ControlChars.CrLf + _
-            "<--->にした場合、図面ファイルの設定になります。スクリプトファイルを実行するパソコンの環境にない場合スクリプトファイルは止まってしまいます。")
+        h.SetHelpString(Me.GroupBox1, STR_HLP_GRP1 + ControlChars.CrLf + STR_HLP_REQ1)
+        h.SetHelpString(Me.GroupBox2, STR_HLP_GRP2 + ControlChars.CrLf + STR_HLP_REQ1)
 
-        h.SetHelpString(Me.GroupBox3, "選択した出力デバイスで、利用可能な用紙サイズを一覧表示します。" + ControlChars.CrLf + _
-                        "<--->にした場合、図面ファイルの設定になります。スクリプトファイルを実行するパソコンの環境にない場合スクリプトファイルは止まってしまいます。")
-        h.SetHelpString(Me.GroupBox4, "印刷する図面の領域を指定します。" + ControlChars.CrLf + _
-            "<--->にした場合、図面ファイルの設定になります。スクリプトファイルを実行するパソコンの環境にない場合スクリプトファイルは止まってしまいます。")
+        h.SetHelpString(Me.GroupBox3, STR_HLP_GRP3 + ControlChars.CrLf + STR_HLP_REQ1)
+        h.SetHelpString(Me.GroupBox4, STR_HLP_GRP4 + ControlChars.CrLf + STR_HLP_REQ1)
         ' The view boxes share hint constants: txtView1 and txtView3 use one text, txtView2 and
         ' txtView4 the other. Editing a constant changes the hint on both boxes.
         h.SetHelpString(Me.cmbView, STR_HLP_GRP41)
@@ -51,11 +47,8 @@ Partial Public Class OptionForm
         ' From here on, plot groups fall back to the drawing file's setting when their check box
         ' is cleared, instead of when "<--->" is chosen. If a group changes how it falls back, its
         ' hint text must change with it.
-        h.SetHelpString(Me.GroupBox6, "[X]および[Y]のオフセット ボックスに正または負の値を入力することで、" + _
-                        "用紙上でジオメトリをオフセットすることができます。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
-        h.SetHelpString(Me.GroupBox7, "出力単位に対する作図単位の相対的なサイズをコントロールします。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
+        h.SetHelpString(Me.GroupBox6, STR_HLP_GRP6 + ControlChars.CrLf + STR_HLP_REQ2)
+        h.SetHelpString(Me.GroupBox7, STR_HLP_GRP7 + ControlChars.CrLf + STR_HLP_REQ2)
 
         ''カラーコントロール
         h.SetHelpString(Me.GroupBox8, STR_HLP_GRP8)
@@ -65,16 +58,11 @@ Partial Public Class OptionForm
         h.SetHelpString(Me.RadioButton1, STR_HLP_GRP101)
         h.SetHelpString(Me.RadioButton2, STR_HLP_GRP102)
 
-        h.SetHelpString(Me.GroupBox11, "出力単位を指定します。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
-        h.SetHelpString(Me.GroupBox12, "上下が逆になるように図面の向きを設定します。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
-        h.SetHelpString(Me.GroupBox13, "用紙の短辺がページの上部となるようにする場合<縦>を選択してください。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
-        h.SetHelpString(Me.GroupBox14, "オブジェクトや画層に割り当てた線の太さを印刷に反映するかどうかを指定します。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
-        h.SetHelpString(Me.GroupBox15, "ビューの印刷方法を指定します。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
+        h.SetHelpString(Me.GroupBox11, STR_HLP_GRP11 + ControlChars.CrLf + STR_HLP_REQ2)
+        h.SetHelpString(Me.GroupBox12, STR_HLP_GRP12 + ControlChars.CrLf + STR_HLP_REQ2)
+        h.SetHelpString(Me.GroupBox13, STR_HLP_GRP13 + ControlChars.CrLf + STR_HLP_REQ2)
+        h.SetHelpString(Me.GroupBox14, STR_HLP_GRP14 + ControlChars.CrLf + STR_HLP_REQ2)
+        h.SetHelpString(Me.GroupBox15, STR_HLP_GRP15 + ControlChars.CrLf + STR_HLP_REQ2)
         h.SetHelpString(Me.grpAutoCAD, STR_HLP_GRP_AUTO_CAD)
 
         h.SetHelpString(Me.chkQuit, STR_HLP_CHKQUIT)
@@ -138,12 +126,12 @@ Partial Public Class OptionForm
 
         ''以下設定と削除オプション
         h.SetHelpString(Me.GroupBox22, "印刷の尺度に比例して線の太さの尺度を変更します。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
+                        STR_HLP_REQ2)
         h.SetHelpString(Me.GroupBox23, "モデル空間のジオメトリを最初に印刷します。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
+                        STR_HLP_REQ2)
         h.SetHelpString(Me.GroupBox24, "ペーパー空間のビューポート内のオブジェクトに" + ControlChars.CrLf + _
                         "[隠線処理]コマンドの操作を適用するかどうかを指定します。" + ControlChars.CrLf + _
-                        "チェックボックスをはずすと、図面ファイルの設定になります。")
+                        STR_HLP_REQ2)
 
         h.SetHelpString(Me.cmbProfile, "現在のAutoCADの設定で利用可能なプロファイルが" + ControlChars.CrLf + _
                         "リスト表示されます。" + ControlChars.CrLf + _
