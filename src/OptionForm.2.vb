@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On 
-Imports Scripter.Alert
 Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
 Partial Public Class OptionForm
