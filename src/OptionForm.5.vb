@@ -263,12 +263,12 @@ Jump_2:
                     Me.Width = Me.Width - 14
                 End With
                 '---   v.9.0.17
-                Call cmbGet(cmbTextReplace1, VB.GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList1", ""), "^/';")
-                Call cmbGet(cmbTextReplace2, VB.GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList2", ""), "^/';")
+                Call cmbGet(cmbTextReplace1, VB.GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList1", ""), STR_CMD_SEPARATOR)
+                Call cmbGet(cmbTextReplace2, VB.GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList2", ""), STR_CMD_SEPARATOR)
                 '---   v.9.0.21
-                Call cmbGet(cmbTextReplace3, VB.GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList3", ""), "^/';")
+                Call cmbGet(cmbTextReplace3, VB.GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList3", ""), STR_CMD_SEPARATOR)
                 '---  v.9.1.27
-                Call cmbGet(cmbTextReplace4, VB.GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList4", ""), "^/';")
+                Call cmbGet(cmbTextReplace4, VB.GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList4", ""), STR_CMD_SEPARATOR)
 
                 Dim A2, A3, A4, A5, A6, A7, A8 As String
                 Dim NA1, NA2, NA3, NA4 As String
@@ -416,8 +416,8 @@ Jump_31:
 
                 '---  ファイル名の書き換え
                 chkBigSmallFile.Checked = CBool(VB.GetSetting(Application.ProductName, "ScriptSetting", "chkBigSmallFile", "True"))
-                Call cmbGet(cmbFile1, VB.GetSetting(Application.ProductName, "ScriptSetting", "FileRenameList1", ""), "^/';")
-                Call cmbGet(cmbFile2, VB.GetSetting(Application.ProductName, "ScriptSetting", "FileRenameList2", ""), "^/';")
+                Call cmbGet(cmbFile1, VB.GetSetting(Application.ProductName, "ScriptSetting", "FileRenameList1", ""), STR_CMD_SEPARATOR)
+                Call cmbGet(cmbFile2, VB.GetSetting(Application.ProductName, "ScriptSetting", "FileRenameList2", ""), STR_CMD_SEPARATOR)
 
                 Dim A2 As String
                 Dim B1, B2, B3, B4 As String
@@ -471,7 +471,7 @@ Jump_40:
                     Me.Width = Me.Width - 14
                 End With
 
-                Call cmbGet(cmbLyDel, VB.GetSetting(Application.ProductName, "ScriptSetting", "cmbLyDelList", "3"), "^/';")
+                Call cmbGet(cmbLyDel, VB.GetSetting(Application.ProductName, "ScriptSetting", "cmbLyDelList", "3"), STR_CMD_SEPARATOR)
 
                 Dim R1, R3, L1, L3 As String
 
@@ -610,20 +610,20 @@ Jump_40:
                     Me.Width = Me.Width - 14
                 End With
 
-                Call cmbGet(ComboBox6, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox6List", "Standard"), "^/';")
-                Call cmbGet(ComboBox8, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox8List", "2.5"), "^/';")
-                Call cmbGet(ComboBox9, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox9List", ""), "^/';")
-                Call cmbGet(ComboBox10, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox10List", ""), "^/';")
-                Call cmbGet(ComboBox11, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox11List", ""), "^/';")
-                Call cmbGet(ComboBox12, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox12List", "0"), "^/';")
-                Call cmbGet(ComboBox13, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox13List", "1"), "^/';")
-                Call cmbGet(ComboBox21, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox21List", "0"), "^/';")
-                Call cmbGet(ComboBox22, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox22List", "0"), "^/';")
-                Call cmbGet(ComboBox23, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox23List", "100"), "^/';")
-                Call cmbGet(ComboBox24, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox24List", "0"), "^/';")
+                Call cmbGet(ComboBox6, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox6List", "Standard"), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox8, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox8List", "2.5"), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox9, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox9List", ""), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox10, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox10List", ""), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox11, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox11List", ""), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox12, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox12List", "0"), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox13, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox13List", "1"), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox21, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox21List", "0"), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox22, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox22List", "0"), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox23, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox23List", "100"), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox24, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox24List", "0"), STR_CMD_SEPARATOR)
 
-                Call cmbGet(ComboBox14, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox14List", "2.5"), "^/';")
-                Call cmbGet(ComboBox15, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox15List", "0"), "^/';")
+                Call cmbGet(ComboBox14, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox14List", "2.5"), STR_CMD_SEPARATOR)
+                Call cmbGet(ComboBox15, VB.GetSetting(Application.ProductName, "ScriptSetting", "ComboBox15List", "0"), STR_CMD_SEPARATOR)
                 Dim HanteiHeight As Integer = 0
                 Dim R1 As String, S1 As String
                 Dim R3 As String(), R4 As String()
@@ -977,7 +977,7 @@ Jump_40:
                 cmbLayout.Text = A1
                 ' Saved lists are kept as a single string joined with "^/';", the same separator
                 ' used with Join and Split throughout this form.
-                Call cmbGet(cmbLayout, VB.GetSetting(Application.ProductName, "ScriptSetting", "LayoutList", "Model"), "^/';")
+                Call cmbGet(cmbLayout, VB.GetSetting(Application.ProductName, "ScriptSetting", "LayoutList", "Model"), STR_CMD_SEPARATOR)
             Case "1"
 
                 Dim iFirstIndex As Integer
@@ -987,7 +987,7 @@ Jump_40:
                 Dim IBool_a1 As Boolean, Ibool_a2 As Boolean
                 Dim IBool_a3 As Integer, IBool_a5 As Integer
 
-                a2 = Nothing : ad2 = Nothing : ad1 = Nothing : AR1 = Split(VB.GetSetting(Application.ProductName, "ScriptSetting", "LayoutList", "Model"), "^/';")
+                a2 = Nothing : ad2 = Nothing : ad1 = Nothing : AR1 = Split(VB.GetSetting(Application.ProductName, "ScriptSetting", "LayoutList", "Model"), STR_CMD_SEPARATOR)
                 iFirstIndex = 0 : ad2 = Nothing
 
                 With listFrm1
@@ -1061,7 +1061,7 @@ Jump_40:
                 ' value is added on its own.
                 If IsArray(ad1) Then
                     '---  20210411 古い文字列を配列から削除する
-                    Call cmbGet(cmbLayout, Join(ad1, "^/';"), "^/';")
+                    Call cmbGet(cmbLayout, Join(ad1, STR_CMD_SEPARATOR), STR_CMD_SEPARATOR)
 
                 Else
                     cmbLayout.Items.Add(A1)
@@ -1076,7 +1076,7 @@ Jump_40:
                         If CStr(cmbLayout.Items(i)) = AR1(IBool_a5) Then AR1(IBool_a5) = ""
                     Next
                 Next
-                Call cmbGet(cmbLayout, Join(AR1, "^/';"), "^/';")
+                Call cmbGet(cmbLayout, Join(AR1, STR_CMD_SEPARATOR), STR_CMD_SEPARATOR)
 
                 cmbLayout.Text = A1
 
@@ -1366,7 +1366,7 @@ Jump_40:
 
                 n0 = Nothing : n2 = Nothing : n4 = Nothing : n3 = Nothing
                 n5 = Nothing : A2tmp = Nothing : A3tmp = Nothing : nView = Nothing
-                Dim ArView As String() = Split(VB.GetSetting(Application.ProductName, "ScriptSetting", "WindowNameList", ""), "^/';")
+                Dim ArView As String() = Split(VB.GetSetting(Application.ProductName, "ScriptSetting", "WindowNameList", ""), STR_CMD_SEPARATOR)
 
                 With listFrm1
                     If .Count = 1 Then
@@ -1491,7 +1491,7 @@ Jump_40:
                 End With
 
                 If IsArray(nView) = True Then
-                    Call cmbGet(cmbView, Join(nView, "^/';"), "^/';")
+                    Call cmbGet(cmbView, Join(nView, STR_CMD_SEPARATOR), STR_CMD_SEPARATOR)
                 Else
                     cmbView.Items.Add(n0)
                 End If
@@ -1505,7 +1505,7 @@ Jump_40:
                         End If
                     Next
                 Next
-                Call cmbGet(cmbView, Join(ArView, "^/';"), "^/';")
+                Call cmbGet(cmbView, Join(ArView, STR_CMD_SEPARATOR), STR_CMD_SEPARATOR)
         End Select
 
         '----  測定単位へのフィット
