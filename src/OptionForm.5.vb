@@ -69,8 +69,7 @@ Partial Public Class OptionForm
                 ' Only versions whose stored "_ENB" flag converts to True are listed. Each flag
                 ' maps to a fixed CADArray index, so a list position matches its CADArray index
                 ' only when no earlier version is missing.
-                Dim Item As ComboBox = cmbAutoCAD
-                With Item
+                With cmbAutoCAD
                     .Items.Clear()
                     '----  インストールされているバージョンのみリストに表示する
                     If CBool(VB.GetSetting(Application.ProductName, "AutoCAD LT Version", "rdoLT2000_ENB", "0")) Then .Items.Add(CADArray(LT2000))
