@@ -506,7 +506,6 @@ Jump_40:
                         End If
                     Else
                         Dim ILyDel As Boolean = False
-                        Dim IFirstIndex As Boolean = False
                         R3 = Nothing : L3 = Nothing
                         For iFirst = 0 To .Count - 2
                             If iFirst = 0 Then
