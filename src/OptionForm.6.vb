@@ -67,19 +67,19 @@ Partial Public Class OptionForm
                 End Select
 
                 'メニューのウィンドウを識別
-                cmbGet(cmbView, GetSetting(Application.ProductName, "ScriptSetting", "WindowNameList", ""), "^/';") 'シート名識別
+                cmbGet(cmbView, GetSetting(Application.ProductName, "ScriptSetting", "WindowNameList", ""), STR_CMD_SEPARATOR) 'シート名識別
                 'テキスト置換1
-                cmbGet(cmbTextReplace1, GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList1", ""), "^/';")
+                cmbGet(cmbTextReplace1, GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList1", ""), STR_CMD_SEPARATOR)
                 'テキスト置換2
-                cmbGet(cmbTextReplace2, GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList2", ""), "^/';")
+                cmbGet(cmbTextReplace2, GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList2", ""), STR_CMD_SEPARATOR)
                 'テキスト置換3
-                cmbGet(cmbTextReplace3, GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList3", ""), "^/';")
+                cmbGet(cmbTextReplace3, GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList3", ""), STR_CMD_SEPARATOR)
                 'テキスト置換4
-                cmbGet(cmbTextReplace4, GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList4", ""), "^/';")
+                cmbGet(cmbTextReplace4, GetSetting(Application.ProductName, "ScriptSetting", "ReplaceList4", ""), STR_CMD_SEPARATOR)
                 'ファイル制御1
-                cmbGet(cmbFile1, GetSetting(Application.ProductName, "ScriptSetting", "FileRenameList1", ""), "^/';")
+                cmbGet(cmbFile1, GetSetting(Application.ProductName, "ScriptSetting", "FileRenameList1", ""), STR_CMD_SEPARATOR)
                 'ファイル制御2
-                cmbGet(cmbFile2, GetSetting(Application.ProductName, "ScriptSetting", "FileRenameList2", ""), "^/';")
+                cmbGet(cmbFile2, GetSetting(Application.ProductName, "ScriptSetting", "FileRenameList2", ""), STR_CMD_SEPARATOR)
 
                 'テキスト置換1
                 cmbTextReplace1.Text = GetSetting(Application.ProductName, "ScriptSetting", "TextReplace1", "")
@@ -129,7 +129,7 @@ Partial Public Class OptionForm
                 CheckBox30.Checked = CBool(GetSetting(Application.ProductName, "ScriptSetting", "CheckBox30", "False"))
                 'レイヤ削除
                 cmbLyDel.Text = GetSetting(Application.ProductName, "ScriptSetting", "cmbLyDel", "3")
-                cmbGet(cmbLyDel, GetSetting(Application.ProductName, "ScriptSetting", "cmbLyDelList", "3"), "^/';")
+                cmbGet(cmbLyDel, GetSetting(Application.ProductName, "ScriptSetting", "cmbLyDelList", "3"), STR_CMD_SEPARATOR)
 
 
                 ' The default passed is the control's own current value, so a missing key leaves
@@ -169,21 +169,21 @@ Partial Public Class OptionForm
                 ' For these boxes the text is set before cmbGet loads the list. The replace and
                 ' file boxes above do the reverse: they load the list first and set the text
                 ' after.
-                cmbGet(ComboBox6, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox6List", "Standard"), "^/';") '用紙サイズ
-                cmbGet(ComboBox8, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox8List", "2.5"), "^/';")
-                cmbGet(ComboBox9, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox9List", ""), "^/';") 'プロッタ設定
-                cmbGet(ComboBox10, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox10List", "001"), "^/';") 'プロットスタイルテーブル
-                cmbGet(ComboBox11, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox11List", ""), "^/';") 'プロッタの向き
-                cmbGet(ComboBox12, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox12List", "0"), "^/';") 'オフセット用紙の原点
-                cmbGet(ComboBox13, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox13List", "1"), "^/';") 'プロットスケール
-                cmbGet(ComboBox16, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox16List", "0"), "^/';") 'レイアウトペーパー(1:1)
+                cmbGet(ComboBox6, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox6List", "Standard"), STR_CMD_SEPARATOR) '用紙サイズ
+                cmbGet(ComboBox8, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox8List", "2.5"), STR_CMD_SEPARATOR)
+                cmbGet(ComboBox9, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox9List", ""), STR_CMD_SEPARATOR) 'プロッタ設定
+                cmbGet(ComboBox10, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox10List", "001"), STR_CMD_SEPARATOR) 'プロットスタイルテーブル
+                cmbGet(ComboBox11, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox11List", ""), STR_CMD_SEPARATOR) 'プロッタの向き
+                cmbGet(ComboBox12, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox12List", "0"), STR_CMD_SEPARATOR) 'オフセット用紙の原点
+                cmbGet(ComboBox13, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox13List", "1"), STR_CMD_SEPARATOR) 'プロットスケール
+                cmbGet(ComboBox16, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox16List", "0"), STR_CMD_SEPARATOR) 'レイアウトペーパー(1:1)
 
-                cmbGet(ComboBox21, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox21List", "0"), "^/';") '用紙サイズ
-                cmbGet(ComboBox22, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox22List", "0"), "^/';") 'プロット方向
-                cmbGet(ComboBox23, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox23List", "100"), "^/';") 'プロット倍率
-                cmbGet(ComboBox24, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox24List", "0"), "^/';") 'オフセット
-                cmbGet(ComboBox14, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox14List", "2.5"), "^/';") 'ストローク
-                cmbGet(ComboBox15, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox15List", "0"), "^/';") 'テキストスタイル
+                cmbGet(ComboBox21, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox21List", "0"), STR_CMD_SEPARATOR) '用紙サイズ
+                cmbGet(ComboBox22, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox22List", "0"), STR_CMD_SEPARATOR) 'プロット方向
+                cmbGet(ComboBox23, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox23List", "100"), STR_CMD_SEPARATOR) 'プロット倍率
+                cmbGet(ComboBox24, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox24List", "0"), STR_CMD_SEPARATOR) 'オフセット
+                cmbGet(ComboBox14, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox14List", "2.5"), STR_CMD_SEPARATOR) 'ストローク
+                cmbGet(ComboBox15, GetSetting(Application.ProductName, "ScriptSetting", "ComboBox15List", "0"), STR_CMD_SEPARATOR) 'テキストスタイル
 
                 '自動保存印刷へ保存
                 RadioButton1.Checked = CBool(GetSetting(Application.ProductName, "ScriptSetting", "FileSavePrint", "True"))

@@ -40,7 +40,7 @@ Partial Public Class OptionForm
                     SaveSetting((Application.ProductName), "ScriptSetting", "Profile", cmbProfile.Text)
                     ' All saved lists share the separator "^/';", so changing it here changes
                     ' the stored format of every list.
-                    SaveSetting((Application.ProductName), "ScriptSetting", "LayoutList", cmbLayoutSave(cmbLayout, "^/';"))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "LayoutList", cmbLayoutSave(cmbLayout, STR_CMD_SEPARATOR))
                     SaveSetting((Application.ProductName), "ScriptSetting", "OutPutDevice", ComboBox1.Text)
                     SaveSetting((Application.ProductName), "ScriptSetting", "Paper", ComboBox3.Text)
                     ' CStr of a CheckState stores its number: 0 unchecked, 1 checked, 2
@@ -55,7 +55,7 @@ Partial Public Class OptionForm
                     SaveSetting((Application.ProductName), "ScriptSetting", "UpDownYes", CStr(RadioButton9.Checked))
                     SaveSetting((Application.ProductName), "ScriptSetting", "View", ComboBox4.Text)
                     SaveSetting((Application.ProductName), "ScriptSetting", "WindowName", cmbView.Text)
-                    SaveSetting((Application.ProductName), "ScriptSetting", "WindowNameList", cmbSave(cmbView, "^/';"))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "WindowNameList", cmbSave(cmbView, STR_CMD_SEPARATOR))
                     ' CSng throws on empty or non-numeric text. The Catch then skips every key
                     ' after this one, while the keys above stay written. The key names pair
                     ' txtView1/txtView3 as the left corner and txtView2/txtView4 as the right.
@@ -117,12 +117,12 @@ Partial Public Class OptionForm
                     SaveSetting((Application.ProductName), "ScriptSetting", "TextReplace4", cmbTextReplace4.Text)
                     SaveSetting((Application.ProductName), "ScriptSetting", "FileRename1", cmbFile1.Text)
                     SaveSetting((Application.ProductName), "ScriptSetting", "FileRename2", cmbFile2.Text)
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList1", cmbSave(cmbTextReplace1, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList2", cmbSave(cmbTextReplace2, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList3", cmbSave(cmbTextReplace3, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList4", cmbSave(cmbTextReplace4, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "FileRenameList1", cmbSave(cmbFile1, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "FileRenameList2", cmbSave(cmbFile2, "^/';"))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList1", cmbSave(cmbTextReplace1, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList2", cmbSave(cmbTextReplace2, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList3", cmbSave(cmbTextReplace3, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList4", cmbSave(cmbTextReplace4, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "FileRenameList1", cmbSave(cmbFile1, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "FileRenameList2", cmbSave(cmbFile2, STR_CMD_SEPARATOR))
                     SaveSetting((Application.ProductName), "ScriptSetting", "cmbData", cmbData.Text)
                     SaveSetting((Application.ProductName), "ScriptSetting", "chkWord", CStr(chkWord.CheckState))
                     SaveSetting((Application.ProductName), "ScriptSetting", "chkBigSmall", CStr(chkBigSmall.CheckState))
@@ -138,7 +138,7 @@ Partial Public Class OptionForm
                     SaveSetting((Application.ProductName), "ScriptSetting", "CheckBox28", CStr(CheckBox28.CheckState))
                     SaveSetting((Application.ProductName), "ScriptSetting", "CheckBox30", CStr(CheckBox30.CheckState))
                     SaveSetting((Application.ProductName), "ScriptSetting", "cmbLyDel", cmbLyDel.Text)
-                    SaveSetting((Application.ProductName), "ScriptSetting", "cmbLyDelList", cmbSave(cmbLyDel, "^/';"))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "cmbLyDelList", cmbSave(cmbLyDel, STR_CMD_SEPARATOR))
                     SaveSetting((Application.ProductName), "ScriptSetting", "CheckBox40", CStr(CheckBox40.CheckState))
                     SaveSetting((Application.ProductName), "ScriptSetting", "CheckBox41", CStr(CheckBox41.CheckState))
                     SaveSetting((Application.ProductName), "ScriptSetting", "CheckBox42", CStr(CheckBox42.CheckState))
@@ -165,20 +165,20 @@ Partial Public Class OptionForm
                     SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox24", ComboBox24.Text)
                     SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox14", ComboBox14.Text)
                     SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox15", ComboBox15.Text)
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox6List", cmbSave(ComboBox6, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox8List", cmbSave(ComboBox8, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox9List", cmbSave(ComboBox9, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox10List", cmbSave(ComboBox10, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox11List", cmbSave(ComboBox11, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox12List", cmbSave(ComboBox12, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox13List", cmbSave(ComboBox13, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox16List", cmbSave(ComboBox16, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox21List", cmbSave(ComboBox21, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox22List", cmbSave(ComboBox22, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox23List", cmbSave(ComboBox23, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox24List", cmbSave(ComboBox24, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox14List", cmbSave(ComboBox14, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox15List", cmbSave(ComboBox15, "^/';"))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox6List", cmbSave(ComboBox6, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox8List", cmbSave(ComboBox8, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox9List", cmbSave(ComboBox9, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox10List", cmbSave(ComboBox10, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox11List", cmbSave(ComboBox11, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox12List", cmbSave(ComboBox12, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox13List", cmbSave(ComboBox13, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox16List", cmbSave(ComboBox16, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox21List", cmbSave(ComboBox21, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox22List", cmbSave(ComboBox22, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox23List", cmbSave(ComboBox23, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox24List", cmbSave(ComboBox24, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox14List", cmbSave(ComboBox14, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ComboBox15List", cmbSave(ComboBox15, STR_CMD_SEPARATOR))
                     SaveSetting((Application.ProductName), "OptionForm", "TabPage", TabControl1.SelectedIndex)
                     SaveSetting((Application.ProductName), "ScriptSetting", "AutoInput", CStr(chkAutoInput.Checked))
                     SaveSetting((Application.ProductName), "ScriptSetting", "AutoInputText", cmbAutoInput.Text)
@@ -675,10 +675,10 @@ Partial Public Class OptionForm
 
                     ' The four replace lists are saved here as well as in "0", so applying
                     ' this page alone stores them.
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList1", cmbSave(cmbTextReplace1, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList2", cmbSave(cmbTextReplace2, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList3", cmbSave(cmbTextReplace3, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList4", cmbSave(cmbTextReplace4, "^/';"))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList1", cmbSave(cmbTextReplace1, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList2", cmbSave(cmbTextReplace2, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList3", cmbSave(cmbTextReplace3, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "ReplaceList4", cmbSave(cmbTextReplace4, STR_CMD_SEPARATOR))
 
 
                 Case "5"
@@ -757,8 +757,8 @@ Partial Public Class OptionForm
 
                     ' The two rename lists are saved here as well as in "0", so applying this
                     ' page alone stores them.
-                    SaveSetting((Application.ProductName), "ScriptSetting", "FileRenameList1", cmbSave(cmbFile1, "^/';"))
-                    SaveSetting((Application.ProductName), "ScriptSetting", "FileRenameList2", cmbSave(cmbFile2, "^/';"))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "FileRenameList1", cmbSave(cmbFile1, STR_CMD_SEPARATOR))
+                    SaveSetting((Application.ProductName), "ScriptSetting", "FileRenameList2", cmbSave(cmbFile2, STR_CMD_SEPARATOR))
 
                 Case "6"
                     With listFrm1
