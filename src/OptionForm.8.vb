@@ -560,7 +560,7 @@ Partial Public Class OptionForm
                                 ' Only these format names are written to column 18. Any other
                                 ' text, including STR_COMBOX_TEXT1, leaves the column
                                 ' unchanged.
-                                Case "AutoCAD 2000", "AutoCAD 2004", "AutoCAD 2007", "AutoCAD 2010", "AutoCAD 2013", "AutoCAD 2016", "AutoCAD 2019", "DXF 2000", "DXF 2004", "DXF 2007", "DXF 2010", "DXF 2013", "DXF 2016", "DXF 2019"
+                                Case STR_CAD2000, STR_CAD2004, STR_CAD2007, STR_CAD2010, STR_CAD2013, STR_CAD2016, STR_CAD2019, STR_CADDXF2000, STR_CADDXF2004, STR_CADDXF2007, STR_CADDXF2010, STR_CADDXF2013, STR_CADDXF2016, STR_CADDXF2019
                                     .Item(18).Text = cmbData.Text
                             End Select
                         End With
