@@ -328,7 +328,7 @@ Partial Public Class OptionForm
                                                 If chkFit.CheckState = System.Windows.Forms.CheckState.Checked Then
                                                     .Item(i).Text = "Fit"
                                                 ElseIf txtMeasure1.Text <> STR_COMBOX_TEXT1 And txtMeasure2.Text <> STR_COMBOX_TEXT1 Then
-                                                    strLayout = CStr(txtMeasure1.Text) & "=" & txtMeasure2.Text
+                                                    strLayout = txtMeasure1.Text & "=" & txtMeasure2.Text
                                                     .Item(i).Text = strLayout
                                                 ElseIf txtMeasure1.Text = STR_COMBOX_TEXT1 And txtMeasure2.Text <> STR_COMBOX_TEXT1 Then
                                                     ' Keeps the part before "=" from the row and
