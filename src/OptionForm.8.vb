@@ -20,7 +20,7 @@ Partial Public Class OptionForm
         Dim chkMs As Boolean
         Dim idx4 As Integer
         Dim idx5 As Integer
-        Dim strRenameJoin As String
+        Dim strPurgeJoin As String
         Dim strStringDel As String
 
         Me.Cursor = Cursors.WaitCursor
@@ -763,7 +763,7 @@ Partial Public Class OptionForm
                 Case "6"
                     With listFrm1
                         For j = 0 To .Count - 1
-                            strRenameJoin = ""
+                            strPurgeJoin = ""
                             If CheckBox20.CheckState = System.Windows.Forms.CheckState.Checked Then
                                 ' Checked writes all eight kinds at once. With CheckBox20
                                 ' indeterminate, column 30 is left alone.
@@ -774,46 +774,46 @@ Partial Public Class OptionForm
                                 ' only CheckBox21 and CheckBox23 checked this gives
                                 ' "ブロック・--・画層・--・--・--・--・--".
                                 If CheckBox21.CheckState = System.Windows.Forms.CheckState.Checked Then
-                                    strRenameJoin = "ブロック・"
+                                    strPurgeJoin = "ブロック・"
                                 Else
-                                    strRenameJoin = "--・"
+                                    strPurgeJoin = "--・"
                                 End If
                                 If CheckBox22.CheckState = System.Windows.Forms.CheckState.Checked Then
-                                    strRenameJoin = (strRenameJoin & "寸法・")
+                                    strPurgeJoin = (strPurgeJoin & "寸法・")
                                 Else
-                                    strRenameJoin = (strRenameJoin & "--・")
+                                    strPurgeJoin = (strPurgeJoin & "--・")
                                 End If
                                 If CheckBox23.CheckState = System.Windows.Forms.CheckState.Checked Then
-                                    strRenameJoin = (strRenameJoin & "画層・")
+                                    strPurgeJoin = (strPurgeJoin & "画層・")
                                 Else
-                                    strRenameJoin = (strRenameJoin & "--・")
+                                    strPurgeJoin = (strPurgeJoin & "--・")
                                 End If
                                 If CheckBox24.CheckState = System.Windows.Forms.CheckState.Checked Then
-                                    strRenameJoin = (strRenameJoin & "線種・")
+                                    strPurgeJoin = (strPurgeJoin & "線種・")
                                 Else
-                                    strRenameJoin = (strRenameJoin & "--・")
+                                    strPurgeJoin = (strPurgeJoin & "--・")
                                 End If
                                 If CheckBox25.CheckState = System.Windows.Forms.CheckState.Checked Then
-                                    strRenameJoin = (strRenameJoin & "印刷・")
+                                    strPurgeJoin = (strPurgeJoin & "印刷・")
                                 Else
-                                    strRenameJoin = (strRenameJoin & "--・")
+                                    strPurgeJoin = (strPurgeJoin & "--・")
                                 End If
                                 If CheckBox26.CheckState = System.Windows.Forms.CheckState.Checked Then
-                                    strRenameJoin = (strRenameJoin & "シェイプ・")
+                                    strPurgeJoin = (strPurgeJoin & "シェイプ・")
                                 Else
-                                    strRenameJoin = (strRenameJoin & "--・")
+                                    strPurgeJoin = (strPurgeJoin & "--・")
                                 End If
                                 If CheckBox27.CheckState = System.Windows.Forms.CheckState.Checked Then
-                                    strRenameJoin = (strRenameJoin & "文字・")
+                                    strPurgeJoin = (strPurgeJoin & "文字・")
                                 Else
-                                    strRenameJoin = (strRenameJoin & "--・")
+                                    strPurgeJoin = (strPurgeJoin & "--・")
                                 End If
                                 If CheckBox28.CheckState = System.Windows.Forms.CheckState.Checked Then
-                                    strRenameJoin = (strRenameJoin & "マルチライン")
+                                    strPurgeJoin = (strPurgeJoin & "マルチライン")
                                 Else
-                                    strRenameJoin = (strRenameJoin & "--")
+                                    strPurgeJoin = (strPurgeJoin & "--")
                                 End If
-                                .Item(j).SubItems(30).Text = strRenameJoin
+                                .Item(j).SubItems(30).Text = strPurgeJoin
                             End If
 
                             ' An indeterminate CheckBox30 leaves column 31 as it is.
