@@ -13,7 +13,7 @@ Partial Public Class OptionForm
         Dim j As Integer
         Dim k As Integer
         Dim strLayout As String
-        Dim strDash As String
+        Dim strFileName As String
         Dim strString As String
         Dim strAry() As String
         Dim strCell As String
@@ -688,7 +688,7 @@ Partial Public Class OptionForm
                         For j = 0 To .Count - 1
                             ' Column 0 is the text the rename works on; it is only read here,
                             ' never written.
-                            strDash = .Item(j).SubItems(0).Text
+                            strFileName = .Item(j).SubItems(0).Text
                             ' Columns 27 and 28 are written before 29 reads them, so the
                             ' result uses the values just applied.
                             For i = 27 To 29
@@ -711,11 +711,11 @@ Partial Public Class OptionForm
                                         If chkMs = True Then '大文字小文字を区別する なら・・・
                                             ' Replaces every occurrence (count -1) from the
                                             ' first character, matching case exactly.
-                                            strString = Replace(strDash, .Item(j).SubItems(27).Text, .Item(j).SubItems(28).Text, 1, -1, CompareMethod.Binary)
+                                            strString = Replace(strFileName, .Item(j).SubItems(27).Text, .Item(j).SubItems(28).Text, 1, -1, CompareMethod.Binary)
                                         Else
                                             ' 大文字小文字を区別しない なら・・・
                                             idx4 = 0
-                                            strStringDel = strDash
+                                            strStringDel = strFileName
                                             ' InStr finds an empty search text at every start
                                             ' position, so with an empty search text the name is
                                             ' left as is and shows as "----" below.
@@ -745,7 +745,7 @@ Partial Public Class OptionForm
                                         ' A name the rename leaves unchanged shows as "----",
                                         ' four dashes, unlike the "---" used for unset columns
                                         ' elsewhere.
-                                        If strString = strDash Then '変換前と変換後が同じなら・・・
+                                        If strString = strFileName Then '変換前と変換後が同じなら・・・
                                             strString = "----"
                                         End If
                                 End Select
