@@ -193,7 +193,7 @@ Partial Public Class OptionForm
         End If
     End Sub
 
-    Private Function CombVata_1(ByVal Cmbox As System.Windows.Forms.ComboBox) As Boolean
+    Private Function WarnIfNotInList(ByVal Cmbox As System.Windows.Forms.ComboBox) As Boolean
         Dim B_Valid As Boolean
         Dim Cmx1 As System.Windows.Forms.ComboBox
         B_Valid = False
@@ -253,7 +253,7 @@ Partial Public Class OptionForm
 
     Private Sub ComboBox1_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ComboBox1.Validating, _
     ComboBox3.Validating, ComboBox2.Validating
-        Call CombVata_1(CType(sender, System.Windows.Forms.ComboBox))
+        Call WarnIfNotInList(CType(sender, System.Windows.Forms.ComboBox))
     End Sub
 
     Private Sub ComboBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.Validated, _

@@ -1669,9 +1669,9 @@ Table0Select:
 
         Select Case SET_SCRIPT_FLAG
             Case "1"
-                Call CombVata_1(ComboBox1)
-                Call CombVata_1(ComboBox2)
-                Call CombVata_1(ComboBox3)
+                Call WarnIfNotInList(ComboBox1)
+                Call WarnIfNotInList(ComboBox2)
+                Call WarnIfNotInList(ComboBox3)
         End Select
 
         Me.Tag = 0
