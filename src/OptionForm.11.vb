@@ -206,7 +206,7 @@ Partial Public Class OptionForm
             Cmbox.Text = STR_COMBOX_TEXT1 And _
             Cmbox.Name <> "ComboBox1" Then
         Else
-            Cmx1 = CType(Cmbox, System.Windows.Forms.ComboBox)
+            Cmx1 = Cmbox
             'デバイスに指定したデータがあるかをチェック
             Dim stradata As String
             ' B_Valid ends True only when the text matches no item. An empty list leaves it False,
