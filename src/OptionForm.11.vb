@@ -194,9 +194,9 @@ Partial Public Class OptionForm
     End Sub
 
     Private Function WarnIfNotInList(ByVal Cmbox As System.Windows.Forms.ComboBox) As Boolean
-        Dim B_Valid As Boolean
+        Dim bNotInList As Boolean
         Dim Cmx1 As System.Windows.Forms.ComboBox
-        B_Valid = False
+        bNotInList = False
         Dim dataset As String
         '読込み直後のエラーチェックか否か
         dataset = GetSetting(Application.ProductName, "OptionForm", "WindowLoad", "0")
@@ -209,20 +209,20 @@ Partial Public Class OptionForm
             Cmx1 = Cmbox
             'デバイスに指定したデータがあるかをチェック
             Dim stradata As String
-            ' B_Valid ends True only when the text matches no item. An empty list leaves it False,
+            ' bNotInList ends True only when the text matches no item. An empty list leaves it False,
             ' so no warning is shown.
             For Each stradata In Cmx1.Items
                 If stradata <> Cmx1.Text Then
-                    B_Valid = True
+                    bNotInList = True
                 Else
-                    B_Valid = False
+                    bNotInList = False
                     Exit For
                 End If
             Next
 
             Select Case Cmbox.Name
                 Case "ComboBox1"
-                    If B_Valid = True Then
+                    If bNotInList = True Then
                         ' This only warns. Validating is not cancelled, so focus can still leave
                         ' the box.
                         ErrorProvider1.SetError(Cmbox, "現在の設定では存在しない出力デバイスです。" & vbNewLine & "このコンピュータで実行する場合にエラーが出る可能性があります。")
@@ -237,11 +237,11 @@ Partial Public Class OptionForm
                     End If
 
                 Case "ComboBox2"
-                    If B_Valid = True Then
+                    If bNotInList = True Then
                         ErrorProvider1.SetError(Cmbox, "現在の設定では存在しない印刷スタイルテーブルです。" & vbNewLine & "このコンピュータで実行する場合にエラーが出る可能性があります。")
                     End If
                 Case "ComboBox3"
-                    If B_Valid = True Then
+                    If bNotInList = True Then
                         ErrorProvider1.SetError(Cmbox, "現在の出力デバイスにはない用紙サイズです。" & vbNewLine & "このコンピュータで実行する場合にエラーが出る可能性があります。")
                     End If
             End Select
@@ -258,10 +258,10 @@ Partial Public Class OptionForm
 
     Private Sub ComboBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.Validated, _
     ComboBox3.Validated, ComboBox2.Validated
-        Dim B_Valid As Boolean
+        Dim bNotInList As Boolean
         Dim dataset As String
         Dim Cmx1 As System.Windows.Forms.ComboBox
-        B_Valid = False
+        bNotInList = False
         '読込み直後のエラーチェックか否か
         dataset = GetSetting(Application.ProductName, "OptionForm", "WindowLoad", "0")
 
@@ -275,16 +275,16 @@ Partial Public Class OptionForm
             Cmx1 = CType(sender, System.Windows.Forms.ComboBox)
             For Each stradata In Cmx1.Items
                 If stradata <> Cmx1.Text Then
-                    B_Valid = True
+                    bNotInList = True
                 Else
-                    B_Valid = False
+                    bNotInList = False
                     Exit For
                 End If
             Next
 
             ' The warning is cleared only when the text matches an item or the list is empty.
             ' Otherwise the warning set during Validating stays.
-            If B_Valid = False Then
+            If bNotInList = False Then
                 ErrorProvider1.SetError(sender, "")
             End If
             Cmx1 = Nothing
