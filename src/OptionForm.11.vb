@@ -225,7 +225,7 @@ Partial Public Class OptionForm
                     If bNotInList = True Then
                         ' This only warns. Validating is not cancelled, so focus can still leave
                         ' the box.
-                        ErrorProvider1.SetError(Cmbox, "現在の設定では存在しない出力デバイスです。" & vbNewLine & "このコンピュータで実行する場合にエラーが出る可能性があります。")
+                        ErrorProvider1.SetError(Cmbox, "現在の設定では存在しない出力デバイスです。" & vbNewLine & STR_ERRMSG_1)
                     End If
                     ' The ".pc3" test ignores case and runs whether or not the device was found.
                     If LCase(Microsoft.VisualBasic.Right(Cmbox.Text, 4)) = ".pc3" Then
@@ -238,11 +238,11 @@ Partial Public Class OptionForm
 
                 Case "ComboBox2"
                     If bNotInList = True Then
-                        ErrorProvider1.SetError(Cmbox, "現在の設定では存在しない印刷スタイルテーブルです。" & vbNewLine & "このコンピュータで実行する場合にエラーが出る可能性があります。")
+                        ErrorProvider1.SetError(Cmbox, "現在の設定では存在しない印刷スタイルテーブルです。" & vbNewLine & STR_ERRMSG_1)
                     End If
                 Case "ComboBox3"
                     If bNotInList = True Then
-                        ErrorProvider1.SetError(Cmbox, "現在の出力デバイスにはない用紙サイズです。" & vbNewLine & "このコンピュータで実行する場合にエラーが出る可能性があります。")
+                        ErrorProvider1.SetError(Cmbox, "現在の出力デバイスにはない用紙サイズです。" & vbNewLine & STR_ERRMSG_1)
                     End If
             End Select
             Cmx1 = Nothing
