@@ -167,10 +167,10 @@ Partial Public Class OptionForm
         Try
             ' GetSetting returns a string. A non-numeric stored value fails the Integer
             ' conversion, so the stored value is reset to 30.
-            CmbC_Count = GetSetting(Application.ProductName, "Application", "CombboxCount", 30)
+            CmbC_Count = GetSetting(Application.ProductName, "Application", "CombboxCount", INT_LIST_MAX_COUNT)
         Catch ex As Exception
-            SaveSetting(Application.ProductName, "Application", "CombboxCount", 30)
-            CmbC_Count = 30
+            SaveSetting(Application.ProductName, "Application", "CombboxCount", INT_LIST_MAX_COUNT)
+            CmbC_Count = INT_LIST_MAX_COUNT
         End Try
 
         CmbC = CType(sender, System.Windows.Forms.ComboBox)
@@ -351,10 +351,10 @@ Partial Public Class OptionForm
         Dim I As Integer
         Dim CmbC_Count As Integer
         Try
-            CmbC_Count = GetSetting(Application.ProductName, "Application", "CombboxCount", 30)
+            CmbC_Count = GetSetting(Application.ProductName, "Application", "CombboxCount", INT_LIST_MAX_COUNT)
         Catch ex As Exception
-            SaveSetting(Application.ProductName, "Application", "CombboxCount", 30)
-            CmbC_Count = 30
+            SaveSetting(Application.ProductName, "Application", "CombboxCount", INT_LIST_MAX_COUNT)
+            CmbC_Count = INT_LIST_MAX_COUNT
         End Try
 
         CmbC = CType(sender, System.Windows.Forms.ComboBox)
