@@ -297,7 +297,7 @@ Partial Public Class OptionForm
             ReDim strGetText(0)
             fiPlotter = di.GetFiles(ComboBox1.Text)
         Catch ex As System.Exception
-            MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "エラーの発生場所は" & VB.vbCrLf & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message & STR_ERR_MESSAGE & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
 
@@ -434,7 +434,7 @@ Chk_NOP:
                 End If
             End If
         Catch ex As System.Exception
-            MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "エラーの発生場所は" & VB.vbCrLf & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message & STR_ERR_MESSAGE & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If Not IsNothing(o) Then
                 o.Close()
@@ -545,7 +545,7 @@ Chk_NOP:
                 End Select
             Catch ex As System.InvalidCastException
             Catch ex As System.Exception
-                MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "エラーの発生場所は" & VB.vbCrLf & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(ex.Message & STR_ERR_MESSAGE & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
@@ -587,7 +587,7 @@ Chk_NOP:
                 End Select
             Catch ex As System.InvalidCastException
             Catch ex As System.Exception
-                MessageBox.Show(ex.Message & vbCrLf & vbCrLf & "エラーの発生場所は" & VB.vbCrLf & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(ex.Message & STR_ERR_MESSAGE & ex.StackTrace, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub

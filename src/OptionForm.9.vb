@@ -615,8 +615,7 @@ Partial Public Class OptionForm
         Catch ex As Exception
             ' Any failure in the steps above lands here, and the remaining steps are skipped,
             ' leaving the lists partly filled.
-            MessageBox.Show(ex.Message & vbCrLf & vbCrLf & _
-            "エラーの発生場所は" & vbCrLf & ex.StackTrace, _
+            MessageBox.Show(ex.Message & STR_ERR_MESSAGE & ex.StackTrace, _
             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
