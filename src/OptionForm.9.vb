@@ -245,7 +245,7 @@ Partial Public Class OptionForm
         Call Comb1Chg()
     End Sub
 
-    Private Function cmbLayoutSave(ByVal cmbbox As ComboBox, Optional ByVal Splitstring As String = "^/';") As String
+    Private Function cmbLayoutSave(ByVal cmbbox As ComboBox, Optional ByVal Splitstring As String = STR_CMD_SEPARATOR) As String
         ' 機能  : レイアウト名のコンボボックスからitemIDの逆引き文字列の差iを作る関数
         ' 返り  : ComboBoxのリストの値を連結した文字列」
         '                  Model^/';Layout1^/';Layout2
@@ -282,7 +282,7 @@ Partial Public Class OptionForm
     End Function
 
 
-    Private Function cmbSave(ByVal cmbbox As ComboBox, Optional ByVal Splitstring As String = "^/';") As String
+    Private Function cmbSave(ByVal cmbbox As ComboBox, Optional ByVal Splitstring As String = STR_CMD_SEPARATOR) As String
         ' 機能  : レイアウト名のコンボボックスからitemIDの逆引き文字列の差iを作る関数
         ' 返り  : ComboBoxのリストの値を連結した文字列」
         '                  Model^/';Layout1^/';Layout2
@@ -309,7 +309,7 @@ Partial Public Class OptionForm
         Return SSS
     End Function
 
-    Private Function cmbGet(ByRef cmbbox As ComboBox, ByVal cmbList As String, Optional ByVal Splitstring As String = "^/';") As Boolean
+    Private Function cmbGet(ByRef cmbbox As ComboBox, ByVal cmbList As String, Optional ByVal Splitstring As String = STR_CMD_SEPARATOR) As Boolean
         ' 機能  : レイアウト名の逆引き文字列を分割して配列に格納する関数
         ' 機能説明 : ComboBoxなどのリストの値から要素分割して
         ' 備考  : なし
