@@ -253,7 +253,6 @@ Partial Public Class OptionForm
         ' 機能説明 : ComboBoxなどのリストの値から要素分割して
         ' 備考  : なし
 
-        Dim SSS As String
         Dim I As Integer
         Dim CMBWRITE1 As String = ""
         Dim BLNmodel As Boolean = False
@@ -277,8 +276,7 @@ Partial Public Class OptionForm
         ' Every kept item was written with a leading separator, so putting "Model" in front once
         ' gives exactly one separator between entries.
         CMBWRITE1 = "Model" & CMBWRITE1
-        SSS = CMBWRITE1
-        Return SSS
+        Return CMBWRITE1
     End Function
 
 
@@ -290,8 +288,6 @@ Partial Public Class OptionForm
         ' 機能説明 : ComboBoxなどのリストの値から要素分割して
         ' 備考  : なし
 
-        Dim SSS As String
-        Dim WWW As String
         Dim I As Integer
         Dim CMBWRITE1 As String = ""
         If cmbbox.Items.Count = 0 Then
@@ -302,11 +298,9 @@ Partial Public Class OptionForm
         For I = 0 To cmbbox.Items.Count - 1
             CMBWRITE1 = CMBWRITE1 & Splitstring & CStr(cmbbox.Items(I))
         Next I
-        WWW = CMBWRITE1
         ' Each item was added with a leading separator; dropping the first gives {"A","B"} →
         ' "A^/';B". An empty list has already returned, so there is always a separator to remove.
-        SSS = WWW.Substring(Splitstring.Length)
-        Return SSS
+        Return CMBWRITE1.Substring(Splitstring.Length)
     End Function
 
     Private Function cmbGet(ByRef cmbbox As ComboBox, ByVal cmbList As String, Optional ByVal Splitstring As String = STR_CMD_SEPARATOR) As Boolean
