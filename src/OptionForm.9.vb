@@ -255,7 +255,6 @@ Partial Public Class OptionForm
 
         Dim I As Integer
         Dim CMBWRITE1 As String = ""
-        Dim BLNmodel As Boolean = False
         ' An empty list returns "" rather than "Model".
         If cmbbox.Items.Count = 0 Then
             Return ""
