@@ -193,7 +193,7 @@ Partial Public Class OptionForm
 
     Private Sub Comb1Chg()
         '現在の用紙サイズを削除
-        Dim sPrinterPaperData As String
+        Dim sACVersion As String
         Dim findstr As String
         ComboBox3.Items.Clear()
         ComboBox3.Items.Add("---")
@@ -215,9 +215,9 @@ Partial Public Class OptionForm
         ' version, profile and device is used. Key example: "15:Default:plotter.pc3"; a stored
         ' value "A4;A3" adds two entries. "?" means nothing was stored.
         If ComboBox3.Items.Count <= 1 Then
-            sPrinterPaperData = GetSetting(Application.ProductName, "AutoCAD LT Version", "Select ACLT", "-1")
+            sACVersion = GetSetting(Application.ProductName, "AutoCAD LT Version", "Select ACLT", "-1")
 
-            findstr = GetSetting(Application.ProductName, "Plotters", sPrinterPaperData & ":" & cmbProfile.Text & ":" & ComboBox1.Text, "?")
+            findstr = GetSetting(Application.ProductName, "Plotters", sACVersion & ":" & cmbProfile.Text & ":" & ComboBox1.Text, "?")
             If findstr <> "?" Then
                 Dim sSelagram() As String = findstr.Split(";"c)
                 ComboBox3.Items.AddRange(sSelagram)
