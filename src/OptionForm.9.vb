@@ -219,8 +219,7 @@ Partial Public Class OptionForm
 
             findstr = GetSetting(Application.ProductName, "Plotters", sACVersion & ":" & cmbProfile.Text & ":" & ComboBox1.Text, "?")
             If findstr <> "?" Then
-                Dim sSelagram() As String = findstr.Split(";"c)
-                ComboBox3.Items.AddRange(sSelagram)
+                ComboBox3.Items.AddRange(findstr.Split(";"c))
             End If
             ' The paper button is enabled only for names ending in lower-case ".pc3" that report
             ' no paper sizes; a name ending in ".PC3" does not match.
