@@ -282,7 +282,7 @@ Partial Public Class OptionForm
     Private Sub cmdPaper_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPaper.Click
         Dim myProcess As New Process
         Dim Str(-1) As String
-        Dim strFileName As String
+        Dim strPaperList As String
         Dim o As Form2
         Dim fi As FileInfo
         Dim fiPlotter() As FileInfo
@@ -418,9 +418,9 @@ Chk_NOP:
             ' found file matched it exactly and its saved list exists ("?" is the not-found
             ' default). Index 1 is chosen when there are at least two entries.
             If sPlotter <> "" Then
-                strFileName = GetSetting(Application.ProductName, "Plotters", AC_Version & ":" & cmbProfile.Text & ":" & ComboBox1.Text, "?")
-                If strFileName <> "?" Then
-                    Str = strFileName.Split(";"c)
+                strPaperList = GetSetting(Application.ProductName, "Plotters", AC_Version & ":" & cmbProfile.Text & ":" & ComboBox1.Text, "?")
+                If strPaperList <> "?" Then
+                    Str = strPaperList.Split(";"c)
                     ' The list starts again from the placeholder, as in Comb1Chg, so a second
                     ' click does not add the sizes twice.
                     ComboBox3.Items.Clear()
