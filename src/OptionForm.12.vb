@@ -23,54 +23,54 @@ Partial Public Class OptionForm
             Case -1
                 bReturn = True
             Case 0, 1, 2
-                If (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "DXF 2000") And sWindowLoad = "0" Then
+                If (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CADDXF2000) And sWindowLoad = "0" Then
                     bReturn = True
-                ElseIf (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "DXF 2000" Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
+                ElseIf (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
                     bReturn = True
                 Else
                     ErrorProvider1.SetError(cmbData, "現在選択されているAutoCADのバージョンでは、< AutoCAD 2000 > または、< DXF 2000 >" & vbCrLf & "以外は、選択できません。")
                     bReturn = False
                 End If
             Case 3, 4, 5, 21, 22, 23
-                If (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004") And sWindowLoad = "0" Then
+                If (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004) And sWindowLoad = "0" Then
                     bReturn = True
-                ElseIf (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
+                ElseIf (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
                     bReturn = True
                 Else
                     ErrorProvider1.SetError(cmbData, "現在選択されているAutoCADのバージョンでは、< AutoCAD 2000 > 、< AutoCAD 2004 > 、< DXF 2000 > 、< DXF 2004 >" & vbCrLf & "以外は、選択できません。")
                     bReturn = False
                 End If
             Case 6, 7, 8, 24, 25, 26
-                If (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "AutoCAD 2007" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = "DXF 2007") And sWindowLoad = "0" Then
+                If (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CAD2007 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_CADDXF2007) And sWindowLoad = "0" Then
                     bReturn = True
-                ElseIf (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "AutoCAD 2007" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = "DXF 2007" Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
+                ElseIf (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CAD2007 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_CADDXF2007 Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
                     bReturn = True
                 Else
                     ErrorProvider1.SetError(cmbData, "現在選択されているAutoCADのバージョンでは" & vbCrLf & " < AutoCAD 2000 > 、< AutoCAD 2004 > 、< AutoCAD 2007 > " & vbCrLf & " < DXF 2000 > 、< DXF 2004 > 、< DXF 2007 > " & vbCrLf & "以外は、選択できません。")
                     bReturn = False
                 End If
             Case 9, 10, 11, 27, 28, 29
-                If (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "AutoCAD 2007" Or cmbData.Text = "AutoCAD 2010" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = "DXF 2007" Or cmbData.Text = "DXF 2010") And sWindowLoad = "0" Then
+                If (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CAD2007 Or cmbData.Text = STR_CAD2010 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_CADDXF2007 Or cmbData.Text = STR_CADDXF2010) And sWindowLoad = "0" Then
                     bReturn = True
-                ElseIf (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "AutoCAD 2007" Or cmbData.Text = "AutoCAD 2010" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = "DXF 2007" Or cmbData.Text = "DXF 2010" Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
+                ElseIf (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CAD2007 Or cmbData.Text = STR_CAD2010 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_CADDXF2007 Or cmbData.Text = STR_CADDXF2010 Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
                     bReturn = True
                 Else
                     ErrorProvider1.SetError(cmbData, "現在選択されているAutoCADのバージョンでは" & vbCrLf & " < AutoCAD 2000 > 、< AutoCAD 2004 > 、< AutoCAD 2007 > 、< AutoCAD 2010 > " & vbCrLf & " < DXF 2000 > 、< DXF 2004 > 、< DXF 2007 > 、< DXF 2010 > " & vbCrLf & "以外は、選択できません。")
                     bReturn = False
                 End If
             Case 12, 13, 14, 30, 31, 32
-                If (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "AutoCAD 2007" Or cmbData.Text = "AutoCAD 2010" Or cmbData.Text = "AutoCAD 2013" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = "DXF 2007" Or cmbData.Text = "DXF 2010" Or cmbData.Text = "DXF 2013") And sWindowLoad = "0" Then
+                If (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CAD2007 Or cmbData.Text = STR_CAD2010 Or cmbData.Text = STR_CAD2013 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_CADDXF2007 Or cmbData.Text = STR_CADDXF2010 Or cmbData.Text = STR_CADDXF2013) And sWindowLoad = "0" Then
                     bReturn = True
-                ElseIf (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "AutoCAD 2007" Or cmbData.Text = "AutoCAD 2010" Or cmbData.Text = "AutoCAD 2013" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = "DXF 2007" Or cmbData.Text = "DXF 2010" Or cmbData.Text = "DXF 2013" Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
+                ElseIf (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CAD2007 Or cmbData.Text = STR_CAD2010 Or cmbData.Text = STR_CAD2013 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_CADDXF2007 Or cmbData.Text = STR_CADDXF2010 Or cmbData.Text = STR_CADDXF2013 Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
                     bReturn = True
                 Else
                     ErrorProvider1.SetError(cmbData, "現在選択されているAutoCADのバージョンでは" & vbCrLf & " < AutoCAD 2000 > 、< AutoCAD 2004 > 、< AutoCAD 2007 > 、< AutoCAD 2010 > 、< AutoCAD 2013 > " & vbCrLf & " < DXF 2000 > 、< DXF 2004 > 、< DXF 2007 > 、< DXF 2010 > 、< DXF 2013 >" & vbCrLf & "以外は、選択できません。")
                     bReturn = False
                 End If
             Case 15, 16, 17, 18, 33, 34, 35, 36
-                If (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "AutoCAD 2007" Or cmbData.Text = "AutoCAD 2010" Or cmbData.Text = "AutoCAD 2013" Or cmbData.Text = "AutoCAD 2016" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = "DXF 2007" Or cmbData.Text = "DXF 2010" Or cmbData.Text = "DXF 2013" Or cmbData.Text = "DXF 2016") And sWindowLoad = "0" Then
+                If (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CAD2007 Or cmbData.Text = STR_CAD2010 Or cmbData.Text = STR_CAD2013 Or cmbData.Text = STR_CAD2016 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_CADDXF2007 Or cmbData.Text = STR_CADDXF2010 Or cmbData.Text = STR_CADDXF2013 Or cmbData.Text = STR_CADDXF2016) And sWindowLoad = "0" Then
                     bReturn = True
-                ElseIf (cmbData.Text = "AutoCAD 2000" Or cmbData.Text = "AutoCAD 2004" Or cmbData.Text = "AutoCAD 2007" Or cmbData.Text = "AutoCAD 2010" Or cmbData.Text = "AutoCAD 2013" Or cmbData.Text = "AutoCAD 2016" Or cmbData.Text = "DXF 2000" Or cmbData.Text = "DXF 2004" Or cmbData.Text = "DXF 2007" Or cmbData.Text = "DXF 2010" Or cmbData.Text = "DXF 2013" Or cmbData.Text = "DXF 2016" Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
+                ElseIf (cmbData.Text = STR_CAD2000 Or cmbData.Text = STR_CAD2004 Or cmbData.Text = STR_CAD2007 Or cmbData.Text = STR_CAD2010 Or cmbData.Text = STR_CAD2013 Or cmbData.Text = STR_CAD2016 Or cmbData.Text = STR_CADDXF2000 Or cmbData.Text = STR_CADDXF2004 Or cmbData.Text = STR_CADDXF2007 Or cmbData.Text = STR_CADDXF2010 Or cmbData.Text = STR_CADDXF2013 Or cmbData.Text = STR_CADDXF2016 Or cmbData.Text = STR_COMBOX_TEXT1) And sWindowLoad = "2" Then
                     bReturn = True
                 Else
                     ErrorProvider1.SetError(cmbData, "現在選択されているAutoCADのバージョンでは" & vbCrLf & " < AutoCAD 2000 > 、< AutoCAD 2004 > 、< AutoCAD 2007 > 、< AutoCAD 2010 > 、< AutoCAD 2013 > 、< AutoCAD 2016 > " & vbCrLf & " < DXF 2000 > 、< DXF 2004 > 、< DXF 2007 > 、< DXF 2010 > 、< DXF 2013 > 、< DXF 2016 >" & vbCrLf & "以外は、選択できません。")

@@ -340,74 +340,74 @@ Partial Public Class OptionForm
             If ProFile = False Then
                 With cmbData
                     cmbData.Items.Clear()
-                    cmbData.Items.Add("AutoCAD 2000")
+                    cmbData.Items.Add(STR_CAD2000)
                     ' The codes come in two groups of three that get the same formats, and each
                     ' higher group adds one AutoCAD and one DXF format. Codes not listed, such as
                     ' 18 to 20, 36 and above, or below -1, fall to Case Else and get every format.
                     Select Case AutoCADVer
                         Case -1, 0, 1, 2
                             '識別名は「2000」以下
-                            cmbData.Items.Add("DXF 2000")
+                            cmbData.Items.Add(STR_CADDXF2000)
                         Case 3, 4, 5, 21, 22, 23
                             '識別名は「LT 2000」以下
-                            cmbData.Items.Add("AutoCAD 2004")
-                            cmbData.Items.Add("DXF 2000")
-                            cmbData.Items.Add("DXF 2004")
+                            cmbData.Items.Add(STR_CAD2004)
+                            cmbData.Items.Add(STR_CADDXF2000)
+                            cmbData.Items.Add(STR_CADDXF2004)
                         Case 6, 7, 8, 24, 25, 26
                             '識別名は「LT 2002」以下
-                            cmbData.Items.Add("AutoCAD 2004")
-                            cmbData.Items.Add("AutoCAD 2007")
-                            cmbData.Items.Add("DXF 2000")
-                            cmbData.Items.Add("DXF 2004")
-                            cmbData.Items.Add("DXF 2007")
+                            cmbData.Items.Add(STR_CAD2004)
+                            cmbData.Items.Add(STR_CAD2007)
+                            cmbData.Items.Add(STR_CADDXF2000)
+                            cmbData.Items.Add(STR_CADDXF2004)
+                            cmbData.Items.Add(STR_CADDXF2007)
 
                         Case 9, 10, 11, 27, 28, 29
                             '識別名は「LT 2004」以下
-                            cmbData.Items.Add("AutoCAD 2004")
-                            cmbData.Items.Add("AutoCAD 2007")
-                            cmbData.Items.Add("AutoCAD 2010")
-                            cmbData.Items.Add("DXF 2000")
-                            cmbData.Items.Add("DXF 2004")
-                            cmbData.Items.Add("DXF 2007")
-                            cmbData.Items.Add("DXF 2010")
+                            cmbData.Items.Add(STR_CAD2004)
+                            cmbData.Items.Add(STR_CAD2007)
+                            cmbData.Items.Add(STR_CAD2010)
+                            cmbData.Items.Add(STR_CADDXF2000)
+                            cmbData.Items.Add(STR_CADDXF2004)
+                            cmbData.Items.Add(STR_CADDXF2007)
+                            cmbData.Items.Add(STR_CADDXF2010)
                         Case 12, 13, 14, 30, 31, 32
                             '識別名は「LT 2005」以下
-                            cmbData.Items.Add("AutoCAD 2004")
-                            cmbData.Items.Add("AutoCAD 2007")
-                            cmbData.Items.Add("AutoCAD 2010")
-                            cmbData.Items.Add("AutoCAD 2013")
-                            cmbData.Items.Add("DXF 2000")
-                            cmbData.Items.Add("DXF 2004")
-                            cmbData.Items.Add("DXF 2007")
-                            cmbData.Items.Add("DXF 2010")
-                            cmbData.Items.Add("DXF 2013")
+                            cmbData.Items.Add(STR_CAD2004)
+                            cmbData.Items.Add(STR_CAD2007)
+                            cmbData.Items.Add(STR_CAD2010)
+                            cmbData.Items.Add(STR_CAD2013)
+                            cmbData.Items.Add(STR_CADDXF2000)
+                            cmbData.Items.Add(STR_CADDXF2004)
+                            cmbData.Items.Add(STR_CADDXF2007)
+                            cmbData.Items.Add(STR_CADDXF2010)
+                            cmbData.Items.Add(STR_CADDXF2013)
                         Case 15, 16, 17, 33, 34, 35  'LT2017対応 LT2016に対応
                             '識別名は「LT 2006」以下
-                            cmbData.Items.Add("AutoCAD 2004")
-                            cmbData.Items.Add("AutoCAD 2007")
-                            cmbData.Items.Add("AutoCAD 2010")
-                            cmbData.Items.Add("AutoCAD 2013")
-                            cmbData.Items.Add("AutoCAD 2016")
-                            cmbData.Items.Add("DXF 2000")
-                            cmbData.Items.Add("DXF 2004")
-                            cmbData.Items.Add("DXF 2007")
-                            cmbData.Items.Add("DXF 2010")
-                            cmbData.Items.Add("DXF 2013")
-                            cmbData.Items.Add("DXF 2016")
+                            cmbData.Items.Add(STR_CAD2004)
+                            cmbData.Items.Add(STR_CAD2007)
+                            cmbData.Items.Add(STR_CAD2010)
+                            cmbData.Items.Add(STR_CAD2013)
+                            cmbData.Items.Add(STR_CAD2016)
+                            cmbData.Items.Add(STR_CADDXF2000)
+                            cmbData.Items.Add(STR_CADDXF2004)
+                            cmbData.Items.Add(STR_CADDXF2007)
+                            cmbData.Items.Add(STR_CADDXF2010)
+                            cmbData.Items.Add(STR_CADDXF2013)
+                            cmbData.Items.Add(STR_CADDXF2016)
                         Case Else
-                            cmbData.Items.Add("AutoCAD 2004")
-                            cmbData.Items.Add("AutoCAD 2007")
-                            cmbData.Items.Add("AutoCAD 2010")
-                            cmbData.Items.Add("AutoCAD 2013")
-                            cmbData.Items.Add("AutoCAD 2016")
-                            cmbData.Items.Add("AutoCAD 2019")  'LT2019対応
-                            cmbData.Items.Add("DXF 2000")
-                            cmbData.Items.Add("DXF 2004")
-                            cmbData.Items.Add("DXF 2007")
-                            cmbData.Items.Add("DXF 2010")
-                            cmbData.Items.Add("DXF 2013")
-                            cmbData.Items.Add("DXF 2016")
-                            cmbData.Items.Add("DXF 2019")  'LT2019対応
+                            cmbData.Items.Add(STR_CAD2004)
+                            cmbData.Items.Add(STR_CAD2007)
+                            cmbData.Items.Add(STR_CAD2010)
+                            cmbData.Items.Add(STR_CAD2013)
+                            cmbData.Items.Add(STR_CAD2016)
+                            cmbData.Items.Add(STR_CAD2019)  'LT2019対応
+                            cmbData.Items.Add(STR_CADDXF2000)
+                            cmbData.Items.Add(STR_CADDXF2004)
+                            cmbData.Items.Add(STR_CADDXF2007)
+                            cmbData.Items.Add(STR_CADDXF2010)
+                            cmbData.Items.Add(STR_CADDXF2013)
+                            cmbData.Items.Add(STR_CADDXF2016)
+                            cmbData.Items.Add(STR_CADDXF2019)  'LT2019対応
                     End Select
                     ' Codes above 1 enable stamping only when cmbScrSetting is on its first entry;
                     ' otherwise the current state is kept.
@@ -430,7 +430,7 @@ Partial Public Class OptionForm
 
                     ' A saved format is restored only if this version's list contains it;
                     ' otherwise "AutoCAD 2000", which every list starts with, is used.
-                    sNam = GetSetting(Application.ProductName, "ScriptSetting", "cmbData", "AutoCAD 2000")
+                    sNam = GetSetting(Application.ProductName, "ScriptSetting", "cmbData", STR_CAD2000)
 
                     Dim a As Boolean = False
                     For z = cmbData.Items.Count - 1 To 0 Step -1
@@ -443,7 +443,7 @@ Partial Public Class OptionForm
                     If a Then
                         cmbData.Text = sNam
                     Else
-                        cmbData.Text = "AutoCAD 2000"
+                        cmbData.Text = STR_CAD2000
                     End If
 
                 End With
