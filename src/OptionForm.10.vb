@@ -303,13 +303,13 @@ Partial Public Class OptionForm
 
         Dim AC_Version As Integer = CInt(GetSetting(Application.ProductName, "AutoCAD LT Version", "Select ACLT", "-1"))
 
-        Dim C1 As Integer() = Nothing
-        Dim sCADName As String() = Nothing
-        Dim iPathLength As Integer() = Nothing
+        Dim iCADVersions As Integer() = Nothing
+        Dim sCADFolders As String() = Nothing
+        Dim iServicePacks As Integer() = Nothing
 
         ' Runs only with a known version and its install folder. The script lists the paper sizes
         ' of every plotter file found and then quits AutoCAD.
-        If (AC_Version >= 0) And AutoCADRegistry(AC_Version, sRegistry, C1, sCADName, iPathLength) Then
+        If (AC_Version >= 0) And AutoCADRegistry(AC_Version, sRegistry, iCADVersions, sCADFolders, iServicePacks) Then
 
             For Each fi In fiPlotter
                 If ComboBox1.Text = fi.Name Then sPlotter = fi.Name
