@@ -64,4 +64,7 @@ Partial Class OptionForm
     Friend WithEvents tabScript3 As System.Windows.Forms.TabPage
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbLyDel As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbScrSetting As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
 End Class
