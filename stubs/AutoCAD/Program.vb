@@ -12,7 +12,7 @@ Module Program
     Const PROFILE_NAME As String = "default"
     Private ReadOnly Products() As String = {"AutoCAD LT\R26\ACADLT-F001:411", "AutoCAD\R21.2\ACAD-F001:411"}
 
-    ' Scripter のスクリプトが書くコマンド名 (PrintScript.vb, TextReplace.vb, OptionForm.10.vb)。
+    ' Scripter のスクリプトが書くコマンド名 (PrintScript.vb, TextReplace.vb, OptionForm.ShadingAndPaperSizes.vb)。
     ' これ以外の行は、いま動いているコマンドへの回答として扱う。
     Private ReadOnly Commands() As String = {"OPEN", "NEW", "CLOSE", "QUIT", "SAVEAS", "PLOT", "PLOTSTAMP", _
         "ZOOM", "UNDO", "GRID", "-STYLE", "-COLOR", "TEXT", "MTEXT", "ERASE", "DELAY", "PURGE", "LAYOUT", _

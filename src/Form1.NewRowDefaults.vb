@@ -3,8 +3,8 @@ Partial Public Class Form1
 
     '-----------------------------------------------------------------------
     ' 新しい行の各列（2～38）にデフォルト値の文字を入れる
-    ' OptionForm がモード "0" で保存した ScriptSetting の値を、OptionForm.8 がモード "1"～"7" で
-    ' 行に書くのと同じ文字にする。キーが無いときは OptionForm.5 / .6 / .9 が読むときの既定値を使う。
+    ' OptionForm がモード "0" で保存した ScriptSetting の値を、OptionForm.SaveSettingForm がモード "1"～"7" で
+    ' 行に書くのと同じ文字にする。キーが無いときは OptionForm.Load / .GetCheckBox / .DeviceLists が読むときの既定値を使う。
     ' 行の今の値で決まるところは、ここで先に作った列の値で決める。0, 1, 17 は AddFiles が入れる
     '-----------------------------------------------------------------------
     Private Function DefaultSubItems() As String()
@@ -45,8 +45,8 @@ Partial Public Class Form1
                 sItem(8) = sView
         End Select
 
-        ' 印刷尺度：1 未満は "1"。右辺が ComboBox5 の尺度（OptionForm.2 の Measure2）にあると、
-        ' OptionForm.5 がその尺度を選ぶので左辺は "1" になる
+        ' 印刷尺度：1 未満は "1"。右辺が ComboBox5 の尺度（OptionForm.Constructor の Measure2）にあると、
+        ' OptionForm.Load がその尺度を選ぶので左辺は "1" になる
         If DefChecked("Measure", "True") Then
             If DefChecked("MeasureFit", "1", True) Then
                 sItem(9) = "Fit"
@@ -60,7 +60,7 @@ Partial Public Class Form1
             End If
         End If
 
-        ' 印刷オフセット：印刷範囲がレイアウトなら中心は使えない（OptionForm.9 が chkCenter を外す）
+        ' 印刷オフセット：印刷範囲がレイアウトなら中心は使えない（OptionForm.DeviceLists が chkCenter を外す）
         If DefChecked("Offset", "True") Then
             If DefChecked("OffsetCenter", "1", True) And sItem(8) <> "レイアウト" Then
                 sItem(10) = "Center"
@@ -75,7 +75,7 @@ Partial Public Class Form1
         sItem(12) = DefCheckRadio("LineBorder", "True", "LineBorderYes", "True", "使用", "不使用")
 
         ' モデル：CheckBox5 の表題は CAD のバージョンで決まり、0～2 以外（未設定の -1 も）は 4 択の
-        ' シェーディング印刷、0～2 は はい/いいえ。LineShadowYes は OptionForm.6 と同じに読む。
+        ' シェーディング印刷、0～2 は はい/いいえ。LineShadowYes は OptionForm.GetCheckBox と同じに読む。
         ' -3（レンダリング）は、読み込み中は RadioButton14.Visible が False なので RadioButton11 になる
         ' レイアウト：隠線|尺度|最後（新しい行には "|" が無いので、チェックなしも中間も "---"）
         If bModel Then
@@ -114,7 +114,7 @@ Partial Public Class Form1
         End Select
 
         '--- 変換（モード "2"：18） ---
-        ' CAD のバージョンの一覧（OptionForm.9 CmbDataSet）に無い形式は AutoCAD 2000 になる。
+        ' CAD のバージョンの一覧（OptionForm.DeviceLists CmbDataSet）に無い形式は AutoCAD 2000 になる。
         ' iYears = 一覧にある最後の年の番号
         Dim sYear() As String = {"2000", "2004", "2007", "2010", "2013", "2016", "2019"}
         Dim iYears As Integer
@@ -155,7 +155,7 @@ Partial Public Class Form1
         sItem(31) = DefCheckText("CheckBox30", "False", "する・" & DefReg("cmbLyDel", "3"), "しない")
 
         '--- 加算（モード "7"：32～38） ---
-        ' ラジオボタンは OptionForm.6 の順に読む：RadioButton24 の既定値は RadioButton23 を読んだ後の状態。
+        ' ラジオボタンは OptionForm.GetCheckBox の順に読む：RadioButton24 の既定値は RadioButton23 を読んだ後の状態。
         ' どちらも外れていれば 32 と 38 は "---"
         Dim bMulti As Boolean = DefChecked("RadioButton23", "False")
         If DefChecked("RadioButton24", CStr(Not bMulti)) Then
@@ -204,12 +204,12 @@ Partial Public Class Form1
         Return DefCheckText(sCheck, sCheckDefault, DefCheckText(sRadio, sRadioDefault, sYes, sNo), STR_ENB_TEXT, bState)
     End Function
 
-    ' 窓の座標：OptionForm.9 と同じく "0.######"（12.50 → 12.5）
+    ' 窓の座標：OptionForm.DeviceLists と同じく "0.######"（12.50 → 12.5）
     Private Function DefCorner(ByVal sKey As String, ByVal sDefault As String) As String
         Return Format(CSng(DefReg(sKey, sDefault)), "0.######")
     End Function
 
-    ' 出力デバイスと用紙が保存されていないとき（OptionForm.9 CmbDataSet、OptionForm.5）：
+    ' 出力デバイスと用紙が保存されていないとき（OptionForm.DeviceLists CmbDataSet、OptionForm.Load）：
     ' 既定のプリンタがインストール済みの一覧にあればその名前、用紙はそのプリンタの既定の用紙。無ければ "---"
     Private Sub DefPrinter(ByRef sDevice As String, ByRef sPaper As String)
         Try
