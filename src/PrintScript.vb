@@ -444,18 +444,18 @@ Public Class PrintScript
                         ' way.
                         If GetSetting(Application.ProductName, "ScriptSetting", "ReadOnlyDlg", "True") = True Then
                             If ReadOnlychk = True Then
-                                Dim setir As Boolean = False
+                                Dim bListed As Boolean = False
                                 ' Names are compared exactly, so a drawing listed twice is warned
                                 ' about once; the array grows by one per new name.
                                 If IsNothing(RadOnlyFiles) = False Then
                                     For Each ReadO In RadOnlyFiles
                                         If ReadO = ofn.FullName Then
-                                            setir = True                           '既に読み取り専用とわかっているとき
+                                            bListed = True                           '既に読み取り専用とわかっているとき
                                             Exit For
                                         End If
                                     Next
                                 End If
-                                If setir = False Then
+                                If bListed = False Then
                                     ReDim Preserve RadOnlyFiles(RadOnlyFilesCunt)
                                     RadOnlyFiles(RadOnlyFilesCunt) = ofn.FullName
                                     RadOnlyFilesCunt = RadOnlyFilesCunt + 1
@@ -702,16 +702,16 @@ Public Class PrintScript
                         End If
                         If GetSetting(Application.ProductName, "ScriptSetting", "ReadOnlyDlg", "True") = True Then
                             If ReadOnlychk = True Then
-                                Dim setir As Boolean = False
+                                Dim bListed As Boolean = False
                                 If IsNothing(RadOnlyFiles) = False Then
                                     For Each ReadO In RadOnlyFiles
                                         If ReadO = ofn.FullName Then
-                                            setir = True                           '既に読み取り専用とわかっているとき
+                                            bListed = True                           '既に読み取り専用とわかっているとき
                                             Exit For
                                         End If
                                     Next
                                 End If
-                                If setir = False Then
+                                If bListed = False Then
                                     ReDim Preserve RadOnlyFiles(RadOnlyFilesCunt)
                                     RadOnlyFiles(RadOnlyFilesCunt) = ofn.FullName
                                     RadOnlyFilesCunt = RadOnlyFilesCunt + 1
@@ -980,16 +980,16 @@ Public Class PrintScript
                         End If
                         If GetSetting(Application.ProductName, "ScriptSetting", "ReadOnlyDlg", "True") = True Then
                             If ReadOnlychk = True Then
-                                Dim setir As Boolean = False
+                                Dim bListed As Boolean = False
                                 If IsNothing(RadOnlyFiles) = False Then
                                     For Each ReadO In RadOnlyFiles
                                         If ReadO = ofn.FullName Then
-                                            setir = True                           '既に読み取り専用とわかっているとき
+                                            bListed = True                           '既に読み取り専用とわかっているとき
                                             Exit For
                                         End If
                                     Next
                                 End If
-                                If setir = False Then
+                                If bListed = False Then
                                     ReDim Preserve RadOnlyFiles(RadOnlyFilesCunt)
                                     RadOnlyFiles(RadOnlyFilesCunt) = ofn.FullName
                                     RadOnlyFilesCunt = RadOnlyFilesCunt + 1
@@ -1736,16 +1736,16 @@ Public Class PrintScript
                         End If
                         If GetSetting(Application.ProductName, "ScriptSetting", "ReadOnlyDlg", "True") = True Then
                             If ReadOnlychk = True Then
-                                Dim setir As Boolean = False
+                                Dim bListed As Boolean = False
                                 If IsNothing(RadOnlyFiles) = False Then
                                     For Each ReadO In RadOnlyFiles
                                         If ReadO = ofn.FullName Then
-                                            setir = True                           '既に読み取り専用とわかっているとき
+                                            bListed = True                           '既に読み取り専用とわかっているとき
                                             Exit For
                                         End If
                                     Next
                                 End If
-                                If setir = False Then
+                                If bListed = False Then
                                     ReDim Preserve RadOnlyFiles(RadOnlyFilesCunt)
                                     RadOnlyFiles(RadOnlyFilesCunt) = ofn.FullName
                                     RadOnlyFilesCunt = RadOnlyFilesCunt + 1
@@ -2039,16 +2039,16 @@ Public Class PrintScript
                         End If
                         If GetSetting(Application.ProductName, "ScriptSetting", "ReadOnlyDlg", "True") = True Then
                             If ReadOnlychk = True Then
-                                Dim setir As Boolean = False
+                                Dim bListed As Boolean = False
                                 If IsNothing(RadOnlyFiles) = False Then
                                     For Each ReadO In RadOnlyFiles
                                         If ReadO = ofn.FullName Then
-                                            setir = True                           '既に読み取り専用とわかっているとき
+                                            bListed = True                           '既に読み取り専用とわかっているとき
                                             Exit For
                                         End If
                                     Next
                                 End If
-                                If setir = False Then
+                                If bListed = False Then
                                     ReDim Preserve RadOnlyFiles(RadOnlyFilesCunt)
                                     RadOnlyFiles(RadOnlyFilesCunt) = ofn.FullName
                                     RadOnlyFilesCunt = RadOnlyFilesCunt + 1
