@@ -793,7 +793,7 @@ Public Class PrintScript
 
         Dim ScrCode As Integer
         Dim iCnt As Integer
-        Dim cyc As New Text.StringBuilder
+        Dim sbScript As New Text.StringBuilder
         Dim sCut() As String
         Dim CADText As String = ""
         Dim jj As Integer
@@ -965,7 +965,7 @@ Public Class PrintScript
                         If System.IO.File.Exists(CADText & SepFExt) = False AndAlso FileSave = False Then
                             Return "Error 2"
                         End If
-                        cyc.Append(paperflg(0) & STR_OPEN & Space(1) & """" & CADText & SepFExt & """" & vbNewLine)
+                        sbScript.Append(paperflg(0) & STR_OPEN & Space(1) & """" & CADText & SepFExt & """" & vbNewLine)
                         Dim ofn As New System.IO.FileInfo(CADText & SepFExt)
                         Dim ReadOnlychk As Boolean = False
                         If ScriptFileSaveflg = False Then
@@ -997,7 +997,7 @@ Public Class PrintScript
                             End If
                         End If
                         If ReadOnlychk = True OrElse (ofn.Attributes And System.IO.FileAttributes.ReadOnly) = System.IO.FileAttributes.ReadOnly Then
-                            cyc.Append("Y" & vbNewLine)  '大文字でないとダメ
+                            sbScript.Append("Y" & vbNewLine)  '大文字でないとダメ
                             ReadOnlyFlg = True
                         Else
                             ReadOnlyFlg = False
@@ -1006,20 +1006,20 @@ Public Class PrintScript
                         ' The zoom to extents is undone with UNDO 1 before PLOT, so the view is
                         ' back as saved. The script comment written here gives the purpose as
                         ' keeping CLOSE from asking to save.
-                        cyc.Append(paperflg(17)) '＜CLOSE＞コマンドで「保存しますか？」と聞いてこないための対策
-                        cyc.Append(paperflg(24) & "ZOOM" & vbNewLine & paperflg(25) & "E" & vbNewLine) 'オブジェクト範囲でズーム
-                        cyc.Append(paperflg(18) & "UNDO" & vbNewLine & paperflg(19) & "1" & vbNewLine & paperflg(20) & STR_PLOT & vbNewLine & paperflg(1))  'ズームを取り消して印刷開始
+                        sbScript.Append(paperflg(17)) '＜CLOSE＞コマンドで「保存しますか？」と聞いてこないための対策
+                        sbScript.Append(paperflg(24) & "ZOOM" & vbNewLine & paperflg(25) & "E" & vbNewLine) 'オブジェクト範囲でズーム
+                        sbScript.Append(paperflg(18) & "UNDO" & vbNewLine & paperflg(19) & "1" & vbNewLine & paperflg(20) & STR_PLOT & vbNewLine & paperflg(1))  'ズームを取り消して印刷開始
                         If ScrCode = 1 Then
-                            cyc.Append("N" & vbNewLine)
+                            sbScript.Append("N" & vbNewLine)
                         Else
-                            cyc.Append("Y" & vbNewLine)
+                            sbScript.Append("Y" & vbNewLine)
                         End If
                     Case 2  'レイアウト名
                         ' The layout name is quoted; "---" sends an empty line for the default.
                         If CADText = "---" Then
-                            cyc.Append(paperflg(iCnt) & vbNewLine)
+                            sbScript.Append(paperflg(iCnt) & vbNewLine)
                         Else
-                            cyc.Append(paperflg(iCnt) & """" & CADText & """" & vbNewLine)
+                            sbScript.Append(paperflg(iCnt) & """" & CADText & """" & vbNewLine)
                         End If
 
                     Case 3  '出力デバイス名
@@ -1032,18 +1032,18 @@ Public Class PrintScript
                         ' page setup name, the device, N to plot to file, and N to saving the page
                         ' setup.
                         If ScrCode = 1 Then
-                            cyc.Append(paperflg(34) & vbNewLine & paperflg(3) & CADText & paperflg(14) & "N" & vbNewLine & paperflg(15) & "N" & vbNewLine)
+                            sbScript.Append(paperflg(34) & vbNewLine & paperflg(3) & CADText & paperflg(14) & "N" & vbNewLine & paperflg(15) & "N" & vbNewLine)
                         Else
-                            cyc.Append(paperflg(iCnt) & CADText)
+                            sbScript.Append(paperflg(iCnt) & CADText)
                         End If
 
                     ' Paper size, scale and offset are passed as typed; "---" sends an empty line.
                     Case 4, 9, 10 '用紙サイズ、印刷尺度、印刷オフセット
                         If ScrCode <> 1 Then
                             If CADText = "---" Then
-                                cyc.Append(paperflg(iCnt) & vbNewLine)
+                                sbScript.Append(paperflg(iCnt) & vbNewLine)
                             Else
-                                cyc.Append(paperflg(iCnt) & CADText & vbNewLine)
+                                sbScript.Append(paperflg(iCnt) & CADText & vbNewLine)
                             End If
                         End If
 
@@ -1057,7 +1057,7 @@ Public Class PrintScript
                             Else
                                 CADText = vbNewLine
                             End If
-                            cyc.Append(paperflg(5) & CADText)
+                            sbScript.Append(paperflg(5) & CADText)
                         End If
 
                     Case 6  '図面の方向
@@ -1069,7 +1069,7 @@ Public Class PrintScript
                             Else
                                 CADText = vbNewLine
                             End If
-                            cyc.Append(paperflg(6) & CADText)
+                            sbScript.Append(paperflg(6) & CADText)
                         End If
 
                     Case 7, 12 '上下反転、線の太さを使用して印刷しますか?
@@ -1084,7 +1084,7 @@ Public Class PrintScript
                                 CADText = vbNewLine
                             End If
 
-                            cyc.Append(paperflg(iCnt) & CADText)
+                            sbScript.Append(paperflg(iCnt) & CADText)
                         End If
 
                     Case 8 '印刷領域
@@ -1112,12 +1112,12 @@ Public Class PrintScript
                                 Case Else
                                     CADText = ""
                             End Select
-                            cyc.Append(paperflg(8) & CADText & vbNewLine)
+                            sbScript.Append(paperflg(8) & CADText & vbNewLine)
                         End If
 
                     Case 11  'スタイルテーブル
                         If ScrCode <> 1 Then
-                            cyc.Append(paperflg(21))
+                            sbScript.Append(paperflg(21))
                             ' STR_NONE or "---" answers N to using a style table and "." for its
                             ' name, which the prompt text gives as none. Any other name answers Y
                             ' and then the name.
@@ -1127,7 +1127,7 @@ Public Class PrintScript
                                 CADText = "Y" & vbNewLine & paperflg(11) & CADText
                             End If
 
-                            cyc.Append(CADText & vbNewLine)
+                            sbScript.Append(CADText & vbNewLine)
                         End If
 
                     Case 13 'ペーパー空間の設定、シェーディング印刷の設定
@@ -1176,9 +1176,9 @@ Public Class PrintScript
                                     jj += 1
                                 Next
                                 ' Plot to file is always answered N after the paper-space answers.
-                                cyc.Append(CADText & paperflg(14) & "N" & vbNewLine)
+                                sbScript.Append(CADText & paperflg(14) & "N" & vbNewLine)
                             Else
-                                cyc.Append(paperflg(13))
+                                sbScript.Append(paperflg(13))
                                 sSepw2 = Split(CADText, "/")
 
                                 ' For AutoCADVersion 3 and above, the value maps to a shading
@@ -1240,9 +1240,9 @@ Public Class PrintScript
                                 ' The rendering branch has already written the plot-to-file N, so
                                 ' it is not added twice.
                                 If sSepw2(0) = STR_RENDERING Then
-                                    cyc.Append(CADText & vbNewLine)
+                                    sbScript.Append(CADText & vbNewLine)
                                 Else
-                                    cyc.Append(CADText & vbNewLine & paperflg(14) & "N" & vbNewLine)
+                                    sbScript.Append(CADText & vbNewLine & paperflg(14) & "N" & vbNewLine)
                                 End If
 
                             End If
@@ -1250,19 +1250,19 @@ Public Class PrintScript
 
                     Case 14 'ページ設定の変更保存、印刷後の保存
                         If ScrCode <> 1 Then
-                            cyc.Append(paperflg(15))
+                            sbScript.Append(paperflg(15))
                             ' Field 14 drives two things. Here it sets the page setup save answer:
                             ' Y for はい and はい(印刷しない), N for いいえ, nothing for other text. Below it
                             ' sets the continue-plot answer and the closing steps.
                             Select Case CADText
                                 Case STR_YES, "はい(印刷しない)"
-                                    cyc.Append("Y" & vbNewLine)
+                                    sbScript.Append("Y" & vbNewLine)
                                 Case STR_NO
-                                    cyc.Append("N" & vbNewLine)
+                                    sbScript.Append("N" & vbNewLine)
                             End Select
                         End If
 
-                        cyc.Append(paperflg(16))
+                        sbScript.Append(paperflg(16))
 
                         ' はい plots and then saves. はい(印刷しない) answers N to plotting and still
                         ' saves. いいえ plots and then discards the changes.
@@ -1428,14 +1428,14 @@ Public Class PrintScript
                                 End If
                         End Select
 
-                        cyc.Append(CADText)
+                        sbScript.Append(CADText)
 
                         ' For AutoCADVersion 5 or 23 with ServicePack False, an empty line follows
                         ' each drawing.
                         Select Case AutoCADVersion
                             Case LT2006, AD2006
                                 If SP = False Then
-                                    cyc.Append(vbNewLine)
+                                    sbScript.Append(vbNewLine)
                                 End If
                         End Select
                         Exit For
@@ -1462,18 +1462,18 @@ Public Class PrintScript
             End If
         End If
 
-        ' Drops the final line break of the last drawing. With no rows cyc is empty and the
+        ' Drops the final line break of the last drawing. With no rows sbScript is empty and the
         ' removal index is negative, so at least one row is required.
-        cyc.Remove(cyc.Length - Len(vbNewLine), Len(vbNewLine))
+        sbScript.Remove(sbScript.Length - Len(vbNewLine), Len(vbNewLine))
 
         ' Plot stamping needs PrintStampGo 1 or 2 and AutoCADVersion 2 or above. The stamp
         ' settings go in front of the first drawing, and PlotStamp True makes StartUPText switch
         ' stamping off before the final close.
         If (PrintStampGo = 1 Or PrintStampGo = 2) And AutoCADVersion >= LT2002 Then
-            cyc.Insert(0, PlotStampAction(True))
-            reg = StartUPText(cyc.ToString, CADQuit, 0, AutoCADVersion, True)
+            sbScript.Insert(0, PlotStampAction(True))
+            reg = StartUPText(sbScript.ToString, CADQuit, 0, AutoCADVersion, True)
         Else
-            reg = StartUPText(cyc.ToString, CADQuit, 0, AutoCADVersion, False)
+            reg = StartUPText(sbScript.ToString, CADQuit, 0, AutoCADVersion, False)
         End If
 
         PrintScript = reg
